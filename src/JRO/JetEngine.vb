@@ -349,4 +349,21 @@ Public Enum SyncModeEnum
     jrSyncModeInternet = 3
 
 End Enum
+
+''' <summary>
+''' The interfaces that callers name: each one is its I-interface with the class that New creates
+''' (CoClass). Filters is the replica's filter collection, whose members nobody calls.
+''' </summary>
+<System.Runtime.InteropServices.ComImport(), System.Runtime.InteropServices.GuidAttribute("9F63D980-FF25-11D1-BB6F-00C04FAE22DA"), System.Runtime.InteropServices.CoClass(GetType(JetEngineClass))> _
+Public Interface JetEngine
+    Inherits IJetEngine
+End Interface
+
+<System.Runtime.InteropServices.ComImport(), System.Runtime.InteropServices.GuidAttribute("D2D139E0-B6CA-11D1-9F31-00C04FC29D52"), System.Runtime.InteropServices.CoClass(GetType(ReplicaClass))> _
+Public Interface Replica
+    Inherits IReplica
+End Interface
+
+Public Interface Filters
+End Interface
 End Namespace
