@@ -135,10 +135,13 @@ Partial Public Class MainForm
 #End Region
 
     ''' <summary>
-    ''' Adds one line to the status window and to the log that schreibelog writes.
+    ''' Adds one line to the status window and to the log that schreibelog writes. The window gets
+    ''' the line break before the line: Mono's SelectAll, which the copy menu uses, selects nothing
+    ''' in a text that ends in one.
     ''' </summary>
     Private Sub Statusakt(ByVal text As String)
-        richTextBox1.AppendText(text & vbNewLine)
+        If richTextBox1.TextLength > 0 Then richTextBox1.AppendText(vbNewLine)
+        richTextBox1.AppendText(text)
         strStatusLog = strStatusLog & CStr(Now()) & ": " & text & vbNewLine
     End Sub
 
