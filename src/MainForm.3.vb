@@ -279,6 +279,8 @@ Partial Public Class MainForm
         Dim dateiname As String
         ' The downloaded file is used only if it exists and both the online and download options
         ' are set. Otherwise the configured input file is used.
+        ' The stream on the ini is only a placeholder; closed, it no longer locks the ini.
+        s.Close()
         If File.Exists(lokalpfad.Text) And onlinecheck.Checked = True And downloadausgabecheck.Checked = True Then
             s = New ZipInputStream(File.OpenRead(lokalpfad.Text))
         ElseIf File.Exists(eingabedatei.Text) Then
