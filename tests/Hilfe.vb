@@ -88,10 +88,13 @@ Public Module Hilfe
         End If
     End Sub
 
+    Private ReadOnly offen As New HashSet(Of Form)
+
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles uhr.Tick
+        ' A dialog's window is used again by its next ShowDialog: answered is only what still shows.
+        offen.RemoveWhere(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not f.Modal Or Not f.Visible Or f.Tag Is "beantwortet" Then Continue For
-            f.Tag = "beantwortet"
+            If Not f.Modal Or Not f.Visible Or Not offen.Add(f) Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then Meldungen.Add(Convert.ToString(f.GetType().GetField("msgbox_text", Alle).GetValue(f)))
             If antworten.Count > 0 Then
                 antworten.Dequeue()(f)
