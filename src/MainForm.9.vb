@@ -169,13 +169,29 @@ Partial Public Class MainForm
     End Function
 
     ''' <summary>
-    ''' Leads through the steps of the tab, asking before each and stopping at No.
+    ''' Leads through the steps of the tab, asking before each and stopping at No. The channel for
+    ''' the sub-channels is chosen in the channel list (Form1).
     ''' </summary>
     Private Sub WizardstartClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim schritte() As Button = {dboxsenderholen, dboxunterkanäle, allesubclick, erstellemyservices}
+        Dim frage() As String = {"Sender von der Box holen?", "", "Alle Unterkanäle auswählen?", "myservices.xml erstellen?"}
         For i As Integer = 0 To schritte.Length - 1
-            Dim frage() As String = {"Sender von der Box holen?", "Unterkanäle von '" & dboxsender.Text & "' abfragen?", "Alle Unterkanäle auswählen?", "myservices.xml erstellen?"}
-            If MessageBox.Show(frage(i), "MyServices-Wizard (Schritt " & (i + 1) & " von " & schritte.Length & ")", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then
+            Dim weiter As Boolean
+            If schritte(i) Is dboxunterkanäle Then
+                Dim auswahl As New Form1
+                auswahl.Text = "MyServices-Wizard: Sender für die Unterkanäle"
+                For k As Integer = 0 To dboxsender.Items.Count - 1
+                    auswahl.listBox1.Items.Add(dboxsender.Items(k))
+                    auswahl.listBox2.Items.Add(chid.Items(k) & " " & dboxsender.Items(k))
+                Next
+                Form1.result = False
+                auswahl.ShowDialog()
+                weiter = Form1.result
+                If weiter Then dboxsender.SelectedIndex = auswahl.listBox1.SelectedIndex
+            Else
+                weiter = MessageBox.Show(frage(i), "MyServices-Wizard", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes
+            End If
+            If Not weiter Then
                 statusBarPanel1.Text = "Wizard abgebrochen"
                 Exit Sub
             End If
