@@ -112,6 +112,11 @@ Public Module Hilfe
     ''' <summary>Chooses this file in an open or save dialog.</summary>
     Public Function Datei(ByVal pfad As String) As Action(Of Form)
         Return Sub(f)
+                   ' The dialog fills its file view after it shows; answering before that crashes Mono.
+                   For i = 1 To 10
+                       Application.DoEvents()
+                       Threading.Thread.Sleep(50)
+                   Next
                    Dim dialog As Object = f.GetType().GetField("owner", Alle).GetValue(f)
                    Dim feldname As FieldInfo = GetType(FileDialog).GetField("fileNameComboBox", Alle)
                    CType(feldname.GetValue(dialog), ComboBox).Text = pfad
