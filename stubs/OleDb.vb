@@ -1,7 +1,6 @@
 ' Stand-in for System.Data.OleDb (Mono has no Jet or OLE DB): the file that "data source=" names
 ' is a SQLite database, reached through Mono.Data.Sqlite. Only the members the program calls.
 ' It takes the program's Jet SQL and says what Jet says where the callers test an error's text.
-Imports System.ComponentModel
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
@@ -18,8 +17,6 @@ Namespace Global.System.Data.OleDb
     Public Delegate Sub OleDbInfoMessageEventHandler(ByVal sender As Object, ByVal e As OleDbInfoMessageEventArgs)
 
     Public Class OleDbConnection
-        Inherits Component
-
         Friend sqlite As SqliteConnection
         Public Event InfoMessage As OleDbInfoMessageEventHandler
 
@@ -47,12 +44,11 @@ Namespace Global.System.Data.OleDb
         End Sub
     End Class
 
+    ' Bound by position, so the name is not kept.
     Public Class OleDbParameter
-        Public ParameterName As String
         Public Value As Object
 
         Public Sub New(ByVal name As String, ByVal value As Object)
-            ParameterName = name
             Me.Value = value
         End Sub
     End Class
