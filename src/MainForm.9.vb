@@ -79,11 +79,13 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Reads every key that inispeichern writes for the selected profile back into its control.
-    ''' Online comes first, because switching it overwrites the download and JtG boxes.
+    ''' Online comes first, because switching it overwrites the download and JtG boxes. onlineoffline
+    ''' also runs when the box keeps its value, since combobox1change has unlocked tabs 3 and 4.
     ''' </summary>
     Private Sub inilesen()
         Dim profil As String = CStr(comboBox1.SelectedItem)
         onlinecheck.Checked = wahr(ini.ReadString(profil, "Online"))
+        onlineoffline(Nothing, Nothing)
         server.Text = ini.ReadString(profil, "Server")
         onlinepfad.Text = ini.ReadString(profil, "OnlinePfad")
         lokalpfad.Text = ini.ReadString(profil, "Lokalpfad")

@@ -15,7 +15,13 @@ Public Class EinstellungenTests
 
     <Fact>
     Public Sub ProfilWahlLaedtFelderUndStandardSperrtTabs()
-        Dim form = Starte(Sub(ini) ini.Write("Profil 1", "Server", "http://127.0.0.1:9"))
+        Dim form = Starte(Sub(ini)
+                              ini.Write("Profil 1", "Server", "http://127.0.0.1:9")
+                              ini.Write("Profil 1", "Online", " 0")
+                              ini.Write("Online", "Online", " 1")
+                              ini.Write("Online", "Nutze Downloadausgabe", " 1")
+                              ini.Write("Online", "JtG verwenden", " 0")
+                          End Sub)
         Dim liste = Feld(Of ComboBox)(form, "comboBox1")
         Assert.Equal("http://127.0.0.1:9", Feld(Of TextBox)(form, "server").Text)
         liste.SelectedIndex = 0
@@ -27,6 +33,16 @@ Public Class EinstellungenTests
         liste.SelectedIndex = 1
         Assert.True(Feld(Of TabPage)(form, "tabPage2").Enabled)
         Assert.True(Feld(Of Button)(form, "prozess").Enabled)
+        ' Profil 1 is offline, like Standard before it: tabs 3 and 4 lock all the same.
+        Assert.False(Feld(Of TabPage)(form, "tabPage3").Enabled)
+        Assert.False(Feld(Of TabPage)(form, "tabPage4").Enabled)
+        Assert.False(Feld(Of TextBox)(form, "server").Enabled)
+        liste.SelectedIndex = 2
+        Assert.True(Feld(Of TabPage)(form, "tabPage3").Enabled)
+        Assert.True(Feld(Of TabPage)(form, "tabPage4").Enabled)
+        Assert.True(Feld(Of TextBox)(form, "server").Enabled)
+        Assert.True(Feld(Of CheckBox)(form, "downloadausgabecheck").Checked)
+        Assert.False(Feld(Of CheckBox)(form, "jtgcheck").Checked)
         form.Close()
     End Sub
 
