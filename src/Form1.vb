@@ -9,6 +9,8 @@ Public Class Form1
 	End Sub
 	
 	Private Sub KlnehmenClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+		' With no channel selected there is nothing to take, and the list stays open.
+		If Me.listBox1.SelectedIndex = -1 Then Exit Sub
 		result = True
 		Form1.kanalname = CStr(Me.listBox1.SelectedItem)
 		' Hidden listBox2 must hold the matching entries in listBox1's order; only the index links

@@ -169,7 +169,8 @@ Partial Public Class MainForm
 			tabPage9.Show()
 			Exit Sub
 		End If
-		If savecheck.Checked Then
+		' Like the save button, auto-save leaves the Standard profile alone.
+		If savecheck.Checked And profilweg.Enabled Then
 		    inispeichern()
 		End If
 		updatemovieguide(sender, e)
@@ -256,7 +257,7 @@ Partial Public Class MainForm
 		' items in the same order. With nothing selected this writes "-1".
 		ini.Write("Standard", "Profil", Str(comboBox1.SelectedIndex))
 		ini.Write("Standard", "Auto-Save", Str(savecheck.CheckState))
-        If (savecheck.Checked) Then inispeichern()
+        If (savecheck.Checked) And profilweg.Enabled Then inispeichern()
     End Sub
     Private Sub onlineoffline(ByVal sender As Object, ByVal e As System.EventArgs)
         server.Enabled = onlinecheck.Checked

@@ -200,8 +200,8 @@ Partial Public Class MainForm
         progressBar1.Value = 0
         Try
             Dim myHttpWebRequest As System.Net.HttpWebRequest = System.Net.WebRequest.Create(movieguideurl) '--> Url
-            Dim myHttpWebResponse As System.Net.HttpWebResponse = myHttpWebRequest.GetResponse '--> Stream
             myHttpWebRequest.Timeout = 15000
+            Dim myHttpWebResponse As System.Net.HttpWebResponse = myHttpWebRequest.GetResponse '--> Stream
             progressBar1.Maximum = myHttpWebResponse.ContentLength
             Statusakt("Downloadgröße: " & progressBar1.Maximum & " byte")
             ' Val gives 0 for a missing entry, so a profile with no stored size only matches a
@@ -293,6 +293,7 @@ Partial Public Class MainForm
             erfolg = False
             Exit Sub
         End If
+        Dim streamWriter As FileStream = Nothing
         Try
 
 
@@ -303,11 +304,11 @@ Partial Public Class MainForm
             ' A directory entry has an empty file name, so nothing is written, but the success
             ' message still follows.
             If dateiname <> String.Empty Then
-                Dim streamWriter As FileStream
                 Dim size As Integer = 2048
                 ' Holds 2049 bytes, and Read uses data.Length, so all of it is filled.
                 Dim data(2048) As Byte
-                If onlinecheck.Checked = True Then
+                ' The same choice as for eingabedatei after the Try, so the unpacked file is read.
+                If downloadausgabecheck.Checked = True Then
                     streamWriter = File.Create(lokalpfad.Text & ".unzipped")
                 Else
                     streamWriter = File.Create(eingabedatei.Text & ".unzipped")
@@ -330,6 +331,8 @@ Partial Public Class MainForm
             s.Close()
             erfolg = True
         Catch ex As Exception
+            s.Close()
+            If streamWriter IsNot Nothing Then streamWriter.Close()
             ' A file that is not a zip is taken as already unpacked. The suffix is cleared so the
             ' raw file is used, and the run still counts as a success.
             If InStr(1, ex.Message, "Wrong Local header") > 0 Then

@@ -52,6 +52,7 @@ Partial Public Class MainForm
             statusBarPanel1.Text = "bereite vor..."
             ' An empty file is rejected before anything is written.
             If sr.Peek() = -1 Then 'file lesen ist no allright!
+                sr.Close()
                 Statusakt("Datei enthält keine Daten! Abbruch...")
                 statusBarPanel1.Text = "Abgebrochen!"
                 enableall()
@@ -223,20 +224,22 @@ Partial Public Class MainForm
                 sw.WriteLine(Line)
                 Dim letzteline As String = Line
                 Dim doppelte As Integer = -1
-                ' Identical consecutive lines are written only once. Each skipped copy lowers
-                ' sachanzneu, so the arrays keep their size while fewer records are read back.
+                ' Identical consecutive lines are written only once. Each skipped empty line is
+                ' one separator fewer and lowers sachanzneu by one, so the arrays keep their size
+                ' while fewer records are read back.
                 Do
                     Line = sr.ReadLine 'from der orginal datei lesen
                     doppelte += 1
                     gedreht += 1
                     progressBar1.Value = gedreht
                     progressBar1.Update()
-                    sachanzneu = sachanzneu - doppelte
+                    If doppelte > 0 And letzteline + "----" = "----" Then sachanzneu = sachanzneu - 1
                 Loop Until letzteline <> Line Or sr.Peek = -1
             Loop Until sr.Peek = -1
-            ' A final empty line closes the last record the same way the separators close the
+            ' The last line was read by the inner loop and is written here. In a guide that ends
+            ' in an empty line it closes the last record the same way the separators close the
             ' others.
-            sw.WriteLine("")
+            sw.WriteLine(Line)
             progressBar1.Value = 0
             progressBar1.Update()
 
@@ -342,7 +345,7 @@ Partial Public Class MainForm
                                         L = Len(sendungenarr(lemperzel, az))
                                         beschreiben4arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 337, L - 336)
                                     End If
-                                    If mena >= 449 And mena <= 1024 Then
+                                    If mena >= 449 Then
                                         beschreiben1arr(lemperzel) = Microsoft.VisualBasic.Left(sendungenarr(lemperzel, az), 112)
                                         beschreiben2arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 113, 112)
                                         beschreiben3arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 225, 112)
@@ -363,10 +366,11 @@ Partial Public Class MainForm
                         progressBar1.Value = lemperzel
                         progressBar1.Update()
                     Next
-                    Statusakt(lemperzel - 1 & " Datensatzvariablen erstellt!")
+                    Statusakt(lemperzel & " Datensatzvariablen erstellt!")
                     progressBar1.Value = 0
                     progressBar1.Update()
                 Catch f As Exception
+                    sr.Close()
                     Statusakt("Fehler bei Variablenerstellung: " & Chr(13) & Chr(10) & f.Message)
                     Me.Refresh()
                     enableall()
@@ -491,9 +495,9 @@ Partial Public Class MainForm
                 uebertragungszaehler = 0
                 Dim akt_uberunter As Boolean = True
                 Dim zeilenzahlwrite As Integer = 10000
+                Dim intmdbcon As New OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";")
                 Try
                     statusBarPanel1.Text = "Schreibe Daten in die Datenbank..."
-                    Dim intmdbcon As New OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";")
                     ' The table is emptied first, so it holds only the broadcasts of this run.
                     Dim clearcmd As New OleDbCommand("delete * from pmg", intmdbcon)
                     Dim intoutDBcmd As New OleDbCommand(" ", intmdbcon)
@@ -512,7 +516,7 @@ Partial Public Class MainForm
                         End If
                         ' With chkNurNeue, broadcasts that have already started are not
                         ' written.
-                        If chkNurNeue.Checked = True And sendunganfang(mena) < Now Then
+                        If chkNurNeue.Checked = True And sendunganfang(mena) < Now And akt_uberunter = True Then
                             uebertragungszaehler += 1
                             akt_uberunter = False
                         End If
@@ -553,8 +557,9 @@ Partial Public Class MainForm
                     intmdbcon.Close()
                     progressBar1.Value = 0
                     progressBar1.Update()
-                    Statusakt((sachanzneu - 1 - uebertragungszaehler) & " Datensätze wurden in die Datenbank:" & vbCrLf & internmdbpfad & vbCrLf & "geschrieben!")
+                    Statusakt((sachanzneu - uebertragungszaehler) & " Datensätze wurden in die Datenbank:" & vbCrLf & internmdbpfad & vbCrLf & "geschrieben!")
                 Catch f As Exception
+                    intmdbcon.Close()
                     Statusakt("Fehler bei schreiben in Tabelle: " & Chr(13) & Chr(10) & f.Message)
                     enableall()
                     Exit Sub

@@ -82,9 +82,9 @@ Partial Public Class MainForm
 	Private Sub ArchivpfadbuttonClick(sender As Object, e As EventArgs)
 		folderBrowserDialog1.SelectedPath = archivpfad
 		folderBrowserDialog1.ShowDialog()
-		' Adds a trailing backslash and collapses a doubled one, so "C:\" stays "C:\". If the
+		' Adds a trailing backslash unless there is one, so "C:\" stays "C:\". If the
 		' dialog is cancelled, the preset path is kept.
-		archivpfad = Replace(folderBrowserDialog1.SelectedPath & "\","\\","\")
+		archivpfad = folderBrowserDialog1.SelectedPath.TrimEnd("\"c) & "\"
 		updatemovieguide(sender,e)
 	End Sub
 	
@@ -176,9 +176,9 @@ Partial Public Class MainForm
 					args(i) = ""
 				Next
 				
-				' At least four arguments are required; with fewer, the launch ends with a
-				' status message.
-				If GetpxArgs.Length < 4 Then
+				' At least five arguments are required, the recording being the fifth; with
+				' fewer, the launch ends with a status message.
+				If GetpxArgs.Length < 5 Then
 					Console.WriteLine("MovieGuider: Nicht genug Argumente für den Start von ProjectX(Dateiname fehlt?)")
 					Statusakt("Nicht genug Argumente für den Start von ProjectX(Dateiname fehlt?)")
 					Exit Sub
@@ -241,11 +241,11 @@ Partial Public Class MainForm
 				End If
 				Dim s1() as string
 				Dim q as integer
-				Dim filename as string
-				Dim aufnamefilename as string
+				Dim filename as string = GetpxArgs(4)
+				Dim aufnamefilename as string = GetpxArgs(4)
 				
 				' Looks the recording up in its own folder without regard to case, to get the
-				' name as stored on disk. With no match, both names stay Nothing.
+				' name as stored on disk. With no match, both keep the name as passed.
 				s1 = System.IO.Directory.GetFiles(System.IO.Path.GetDirectoryName(GetpxArgs(4)), "*.*")
 				For q = 0 To s1.Length - 1
 					If GetpxArgs(4).ToString.ToLower = s1(q).ToString.ToLower Then
@@ -387,7 +387,7 @@ Partial Public Class MainForm
 	End Sub
 	
 	Private Sub MainFormLoad(sender As Object, e As EventArgs)
-		Dim profile(20) As String
+		Dim profile(0) As String
 		Dim sep As String = ";"
 		Dim aktstartstring As String = Command()
 		Dim dbox As Boolean
@@ -429,7 +429,7 @@ Partial Public Class MainForm
 					End If
 					If InStr(GetCommandLineArgs(i), "/p") <> 0 Then
 						
-						' "/p1;3" yields {"1","3"} and replaces the 21-slot default, so the
+						' "/p1;3" yields {"1","3"} and replaces the one-slot default, so the
 						' array then has one slot per entry.
 						profile = Replace(GetCommandLineArgs(i), "/p", "").Split(sep.ToCharArray)
 						If profile(0) = "" Then
@@ -489,6 +489,7 @@ Partial Public Class MainForm
 			' Read with the system's default ANSI code page.
 			Dim tr As System.IO.StreamReader = New System.IO.StreamReader(mydir & "ReadMe.txt", System.Text.Encoding.Default)
 			richTextBox2.AppendText(tr.ReadToEnd())
+			tr.Close()
 		Else
 			richTextBox2.AppendText("Die ReadMe.txt im MovieGuider-Verzeichnis wurde nicht gefunden")
 			
@@ -498,7 +499,7 @@ Partial Public Class MainForm
 	Private Sub SplitpfadbuttonClick(sender As Object, e As EventArgs)
 		folderBrowserDialog1.SelectedPath = splitpfad
 		folderBrowserDialog1.ShowDialog()
-		splitpfad = Replace(folderBrowserDialog1.SelectedPath & "\","\\","\")
+		splitpfad = folderBrowserDialog1.SelectedPath.TrimEnd("\"c) & "\"
 		updatemovieguide(sender,e)
 	End Sub
 	

@@ -33,11 +33,12 @@ Partial Public Class MainForm
                 kurz = True
             End If
             If entferne00check.Checked = True Then
-                ' This removes "_00" through "_09" from the output path, for example "film_01.xml"
-                ' becomes "film.xml". It stops once no underscore is left or after ten tries, so
-                ' an underscore in a folder name cannot loop forever.
+                ' This removes "_00" through "_09" from the file name of the output path, for
+                ' example "film_01.xml" becomes "film.xml", and leaves its folder as it is. It stops
+                ' once no underscore is left or after ten tries, so an underscore in a folder name
+                ' cannot loop forever.
                 Do Until InStr(dateiname, "_") = 0 Or b = 10
-                    dateiname = dateiname.Replace("_0" & b, "")
+                    dateiname = Path.Combine(Path.GetDirectoryName(dateiname), Path.GetFileName(dateiname).Replace("_0" & b, ""))
                     b = b + 1
                 Loop
             End If
@@ -70,6 +71,7 @@ Partial Public Class MainForm
                 End Select
                 b = b + 1
             Loop
+            epgstreamReader.Close()
             ' With this option the title comes from the file name, cut at the last "-". For
             ' example, "Titel-123" gives "Titel".
             If titelausnamen.Checked Then
@@ -86,7 +88,7 @@ Partial Public Class MainForm
 
             Dim apid$, audiospuren$
             If kurz = False Then
-                Dim logfile As New StreamReader(pfad & "\log.txt", Encoding.Default)
+                Using logfile As New StreamReader(pfad & "\log.txt", Encoding.Default)
                 b = 0
                 ' b counts recognised entries, not lines. Reading stops after nine matches or at
                 ' the end of the file.
@@ -136,7 +138,7 @@ Partial Public Class MainForm
                         b = b + 1
                     End If
                 Loop
-                logfile.Close()
+                End Using
                 b = 0
                 For b = 1 To 3
                     ' An audio PID of "0" means no track. The rest are joined with spaces into the
@@ -227,6 +229,7 @@ Partial Public Class MainForm
             ' The database entry is made independently of the XML checkbox. It needs both the
             ' checkbox ticked and the checkbox enabled.
             If MovieDBini.Checked And MovieDBini.Enabled Then
+                Dim dbc As New OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";")
                 Try
                     Console.WriteLine("MovieGuider: Aktualisiere FilmDB...")
                     Statusakt("Aktualisiere FilmDB: " & epgtitel.Replace("'", ""))
@@ -244,7 +247,6 @@ Partial Public Class MainForm
                         logfile.Close()
                     End If
 
-                    Dim dbc As New OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";")
                     Dim ole_cmdload As New OleDbCommand("delete * from pmg", dbc)
                     Dim ole_cmd As New OleDbCommand("SELECT * FROM Filme", dbc)
                     Dim ole_cmdcreate As String = "CREATE TABLE Filme (id INT IDENTITY(10000,1) PRIMARY KEY UNIQUE,Titel CHAR(128),Beschreibung1 TEXT,Beschreibung2 TEXT,Audio1 CHAR(30),Audio2 CHAR(30),Audio3 CHAR(30),Aufnahmezeit DATE,FSK TINYINT,DVD BIT ,Speicherort TEXT,Kanal CHAR(30),Datenrate Char(30),Laenge SMALLINT,Genre Char(30),Darsteller Char(255),Regie Char(128),Land Char(30),Jahr SMALLINT,Serie BIT,Serientitel CHAR(128),Folgentitel CHAR(128),Staffel SMALLINT,Folge SMALLINT,Aufloesung CHAR(30),Cover BIT)"
@@ -356,6 +358,7 @@ Partial Public Class MainForm
                     ole_cmd.ExecuteNonQuery()
                     dbc.Close()
                 Catch ex As Exception
+                    dbc.Close()
                     Statusakt("Fehler bei Erstellung der FilmDB-Einträge: " & vbCrLf & ex.Message)
                     Console.WriteLine("MovieGuider: Fehler bei Erstellung der FilmDB-Einträge!")
                 End Try

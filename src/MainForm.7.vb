@@ -185,9 +185,9 @@ Partial Public Class MainForm
 		
 		Dim ch As Int32 = 0
 		Dim pfad As String = mydir & "myservices.xml"
-		' The file is opened and truncated before any box request, so a failed request still
-		' leaves it emptied. The Catch closes the writer.
-		Dim objStreamWriter As StreamWriter = New StreamWriter(pfad)
+		' The file is opened only when its content is complete, so a failed request leaves it as it
+		' was. The Catch closes the writer if it was opened.
+		Dim objStreamWriter As StreamWriter = Nothing
 		Dim flagout As Boolean = false
 		Dim i As Object = 0
 		Dim senderform3 As Form3 = new Form3
@@ -295,6 +295,7 @@ Partial Public Class MainForm
 			str = str & "  " & replace(Strings.Left(zapitname, zapitname.IndexOf(" ")) & ">", "<", "</" ) & ";" & vbCrLf
 			str = str & ("</zapit>")
 			' Each line is written with a bare LF ending.
+			objStreamWriter = New StreamWriter(pfad)
 			objStreamWriter.NewLine = vbLf
 			Dim robject() As String = str.split (";"c)
 			For i = 0 To robject.Length - 1 Step 1
@@ -306,7 +307,7 @@ Partial Public Class MainForm
 			tabPage1.Show
 			Statusakt("Datei erstellt: " & vbCrLf & pfad)
 		Catch ex As Exception
-			objStreamWriter.Close()
+			If objStreamWriter IsNot Nothing Then objStreamWriter.Close()
 			Autoxmlclick.Text = "Auto"
 			inloop = False
 			dboxloop = inloop
@@ -428,6 +429,8 @@ Partial Public Class MainForm
 						Autoxmlclick.Text = "Auto"
 						dboxloop = False
 						erstellemyservices.PerformClick
+						' A failed file step has already reported its error and ended the run.
+						If Not inloop Then Exit Sub
 						' inloop is cleared only after the file step, so the guarded handlers stay
 						' blocked until then.
 						inloop = False

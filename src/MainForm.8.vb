@@ -39,7 +39,7 @@ Partial Public Class MainForm
 	 	 Dim da As New OleDb.OleDbDataAdapter
 	 Dim ds As New DataSet
 	 Dim mytable As New DataTable
-	
+	 Dim thedbcon As New OleDb.OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";") 'Connection-Object erzeugen
 	
 	 Try
 	
@@ -50,7 +50,6 @@ Partial Public Class MainForm
 	    dbapid2.Text = ""
 	    dbapid3.Text = ""
 	    statusBarPanel1.Text = "Lese Daten aus Datenbank..."
-		  		 Dim thedbcon As New OleDb.OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";") 'Connection-Object erzeugen
 		  		 Dim thedbcmdd As New OleDb.OleDbCommand("delete * from Pids", thedbcon)
 		   		 Dim thedbcmds As New OleDb.OleDbCommand("SELECT * FROM Pids", thedbcon) 'Command-Object erzeugen
 		   		 Dim thedbcmdi As New OleDb.OleDbCommand(" ", thedbcon)
@@ -69,6 +68,9 @@ Partial Public Class MainForm
 				 thedbcon.Close()
 				 statusBarPanel1.Text = "Fertig"
 	 Catch sleseb As Exception
+	  ' A failed read does not count as read.
+	  dataGrid1.Enabled = False
+	  thedbcon.Close()
 	  Statusakt("Fehler bei PID-DB: " & sleseb.Message)
 	 End Try
 	 	
@@ -114,11 +116,13 @@ Partial Public Class MainForm
 	     Next
 	     
 	   Else
-	     ' Five fallback entries make every field show 0, with the failure text as its tooltip.
+	     ' Five fallback entries make every field show 0, the audio fields with the failure text as
+	     ' their tooltip.
 	     ReDim lpidswerte(4)
 	     For ls = 0 To 4 ' Keine Antwort
 	      lpidswerte(ls) = "0" & " Anfrage nicht erfolgreich"
 	     Next
+	     lpidswerte(0) = "0"
 	     statusBarPanel1.Text = "Senderanfrage für " &dbkanalid.Text & " war nicht erfolgreich!"
 	   End If
 	   
@@ -163,9 +167,9 @@ Partial Public Class MainForm
 	   lpidswerte = GetChannels(lpids)
 	   Dim idn As Object
 	   For idn = 0 To lpidswerte.Length-1
-	    ' The first channel line that starts with the id text wins, and "id " is removed from it
-	    ' to leave the name.
-	    If lpidswerte(idn).StartsWith(dbkanalid.Text) Then
+	    ' The first channel line that starts with the id text and a space wins, and "id " is
+	    ' removed from it to leave the name.
+	    If lpidswerte(idn).StartsWith(dbkanalid.Text & " ") Then
 	     dbkanalname.Text = lpidswerte(idn).Replace(dbkanalid.Text & " ", "")
 	     bennicht = True
 	     Exit For
@@ -220,6 +224,7 @@ Partial Public Class MainForm
 	  anzahl = getrows()
 	 Catch dbkle As Exception
 	 		 Statusakt("Fehler beim prüfen der Datengridlänge: " & dbkle.Message)
+	 		 Exit Sub
 	end try	 
 	 Dim x As Integer = 0
 	 Dim y As Integer = 0
@@ -233,6 +238,7 @@ Partial Public Class MainForm
 	 Dim rwwahl As Integer = 0
 	 Dim ptlaeschen As Boolean = True
 	 Dim formg As New Form2
+	 Dim thedbcon2 As New OleDb.OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";") 'Connection-Object erzeugen
 	Try
 	  If Not dataGrid1.Enabled Then 
 	  		statusBarPanel1.Text = "Erst die Datenbank einlesen!"
@@ -271,16 +277,18 @@ Partial Public Class MainForm
 	   Next
 	   statusBarPanel1.Text = "Schreibe in Datenbank..."
 
-	   	  		 Dim thedbcon2 As New OleDb.OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";") 'Connection-Object erzeugen
 		  		 Dim thedbcmdd As New OleDb.OleDbCommand("delete * from Pids", thedbcon2)
 		   		 Dim thedbcmds As New OleDb.OleDbCommand("SELECT * FROM Pids", thedbcon2) 'Command-Object erzeugen
 		   		 Dim thedbcmdi As New OleDb.OleDbCommand(" ", thedbcon2)
 
 		   		 thedbcon2.Open()
 		   		 
-		   		 ' The table is rebuilt by deleting every row and inserting all rows again. Every
-		   		 ' row is therefore collected into the arrays first, because after this delete
-		   		 ' only the arrays still hold the data.
+		   		 ' The table is rebuilt by deleting every row and inserting all rows again, in one
+		   		 ' transaction: a failed insert leaves the table as it was, since closing the
+		   		 ' connection without Commit rolls the delete back.
+		   		 Dim transaktion As OleDb.OleDbTransaction = thedbcon2.BeginTransaction()
+		   		 thedbcmdd.Transaction = transaktion
+		   		 thedbcmdi.Transaction = transaktion
 		   		 thedbcmdd.ExecuteNonQuery() 
 		   	   For y = 0 To anzahl -1
 		   		formg.Refresh()
@@ -288,6 +296,7 @@ Partial Public Class MainForm
 		   		 PidsInsertVorbereiten(thedbcmdi, kanalids(y), kanalnames(y), vpids(y), apids1(y), apids2(y), apids3(y)) 'Sql-Kommando
                  thedbcmdi.ExecuteNonQuery() 'Kommando ausfuehren
             Next		   
+	   		 transaktion.Commit()
 	   		 thedbcon2.Close() 'verbindung schliessen
 
 	  formg.Close()
@@ -296,6 +305,7 @@ Partial Public Class MainForm
 	  dblesen.PerformClick()
 	  
 	 Catch mainupp As Exception
+	  thedbcon2.Close()
 	  formg.Close()
 	  statusBarPanel1.Text = "Fehler!"
 	 		 Statusakt("Fehler beim Datenbankupdate(Pids): " & mainupp.Message )
@@ -389,10 +399,10 @@ Partial Public Class MainForm
 	  
 	  Exit Sub	
 	 End If
+	      Dim thedbcon As New OleDb.OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";") 'Connection-Object erzeugen
 	   Try
 	 
 	  statusBarPanel1.Text = "Schreibe in Datenbank..."
-	      Dim thedbcon As New OleDb.OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";") 'Connection-Object erzeugen
        			  Dim thedbcmdd As New OleDb.OleDbCommand("delete * from Pids", thedbcon)
 		   		 Dim thedbcmds As New OleDb.OleDbCommand("SELECT * FROM Pids", thedbcon) 'Command-Object erzeugen
 		   		 Dim thedbcmdi As New OleDb.OleDbCommand(" ", thedbcon)		   		
@@ -415,6 +425,7 @@ Partial Public Class MainForm
 				 End Select
 
 	 Catch dbd As Exception
+	  thedbcon.Close()
 	  statusBarPanel1.Text = "Fehler!"
 	  				 Statusakt("Fehler beim löschen aus 'Pids': " & dbd.Message )
 	 End Try
@@ -438,7 +449,8 @@ Partial Public Class MainForm
 	End Sub
 	 
 	Private Sub DbimportClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-	 ' Indexes 0 to 100 give room for 101 CSV lines. A longer file raises an index error.
+	 ' Indexes 0 to 100 give room for 101 CSV lines. A longer file makes room for each further
+	 ' line and keeps one empty slot after it, where inserting stops.
 	 Dim kanalids(100) As String
 	 Dim kanalnames(100) As String
 	 Dim vpids(100) As String
@@ -466,6 +478,7 @@ Partial Public Class MainForm
 	  Dim z As Integer = 0
 	  Dim kanald() As String
 	  While strim.Peek <> -1
+		   		   If z >= kanalids.Length - 1 Then ReDim Preserve kanalids(z + 1), kanalnames(z + 1), vpids(z + 1), apids1(z + 1), apids2(z + 1), apids3(z + 1)
 		   		   kanald = getcsv(strim.ReadLine)
 		   		   ' Quotes are stripped. A line with fewer than six fields raises an index error,
 		   		   ' which is reported further down as missing fields.
@@ -485,9 +498,11 @@ Partial Public Class MainForm
 				thedbcon.Open() 
 		 		thedbcmdd.ExecuteNonQuery()
 				Case Windows.Forms.DialogResult.Cancel
+				 strim.Close()
 				 statusBarPanel1.Text =  "Abgebrochen"
 				 Exit Sub
 				Case Windows.Forms.DialogResult.Ignore
+				 strim.Close()
 				 statusBarPanel1.Text =  "Abgebrochen"
 				 Exit Sub
 				End Select

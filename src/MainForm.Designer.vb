@@ -1992,7 +1992,7 @@ Partial Public Class MainForm
 		Me.tabControl3.SelectedIndex = 0
 		Me.tabControl3.Size = New System.Drawing.Size(544, 224)
 		Me.tabControl3.TabIndex = 0
-		AddHandler Me.tabControl3.TabIndexChanged, AddressOf Me.tabwechsel
+		AddHandler Me.tabControl3.SelectedIndexChanged, AddressOf Me.tabwechsel
 		' 
 		' statusBarPanel1
 		' 
@@ -2223,7 +2223,7 @@ Partial Public Class MainForm
 		Me.tabControl2.SelectedIndex = 0
 		Me.tabControl2.Size = New System.Drawing.Size(544, 224)
 		Me.tabControl2.TabIndex = 0
-		AddHandler Me.tabControl2.TabIndexChanged, AddressOf Me.tabwechsel
+		AddHandler Me.tabControl2.SelectedIndexChanged, AddressOf Me.tabwechsel
 		AddHandler Me.tabControl2.SelectedIndexChanged, AddressOf Me.TabControl2SelectedIndexChanged
 		' 
 		' tabspezial

@@ -42,6 +42,19 @@ Namespace Global.System.Data.OleDb
         Public Sub Close()
             If sqlite IsNot Nothing Then sqlite.Close()
         End Sub
+
+        ' Closing the connection before Commit rolls the transaction back.
+        Public Function BeginTransaction() As OleDbTransaction
+            Return New OleDbTransaction With {.sqlite = sqlite.BeginTransaction()}
+        End Function
+    End Class
+
+    Public Class OleDbTransaction
+        Friend sqlite As SqliteTransaction
+
+        Public Sub Commit()
+            sqlite.Commit()
+        End Sub
     End Class
 
     ' Bound by position, so the name is not kept.
@@ -73,6 +86,7 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbCommand
         Public CommandText As String
         Public ReadOnly Parameters As New OleDbParameterCollection
+        Public Transaction As OleDbTransaction
         Private ReadOnly verbindung As OleDbConnection
 
         Public Sub New(ByVal sql As String, ByVal connection As OleDbConnection)
@@ -85,6 +99,7 @@ Namespace Global.System.Data.OleDb
             Dim sql As String = Regex.Replace(CommandText, "delete\s+\*\s+from", "DELETE FROM", RegexOptions.IgnoreCase)
             sql = Regex.Replace(sql, "INT\s+IDENTITY\s*\(\s*\d+\s*,\s*1\s*\)\s+PRIMARY\s+KEY(\s+UNIQUE)?", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
             Dim cmd As New SqliteCommand(sql, verbindung.sqlite)
+            If Transaction IsNot Nothing Then cmd.Transaction = Transaction.sqlite
             For Each p As OleDbParameter In Parameters
                 cmd.Parameters.Add(New SqliteParameter() With {.Value = If(p.Value, DBNull.Value)})
             Next

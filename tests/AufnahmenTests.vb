@@ -79,7 +79,8 @@ Public Class AufnahmenTests
             Threading.Thread.Sleep(100)
         Next
         Assert.Equal("-i " & ts & " -o", File.ReadAllText(argumente).Trim())
-        Dim log = PxAufruf(Path.Combine(ordner, "X.ini"), ts, Sub(ini) ini.Write("Standard", "EPG2XML", "False"))
+        ' Given with a doubled slash, the recording matches no name that its folder lists.
+        Dim log = PxAufruf(Path.Combine(ordner, "X.ini"), ts.Replace("/Film Eins", "//Film Eins"), Sub(ini) ini.Write("Standard", "EPG2XML", "False"))
         Assert.Contains("Information: Keine Startoption gesetzt! Abbruch...", log)
     End Sub
 
@@ -98,6 +99,13 @@ Public Class AufnahmenTests
         Assert.DoesNotContain("channelname", xml)
         Assert.Contains("Erstelle kurze xml - LOG.txt fehlt", Status(form))
         Assert.Equal({"Film Eins|" & ts}, Abfrage(mdb, "SELECT Titel, Speicherort FROM Filme"))
+        ' The EPG file is free again; "Entferne _00" cuts the file name only, not its folder.
+        Dim serie = Directory.CreateDirectory(Path.Combine(ordner, "Serie_01")).FullName
+        File.Copy(Path.Combine(aufnahmen, "epg.txt"), Path.Combine(serie, "epg.txt"))
+        File.WriteAllText(Path.Combine(aufnahmen, "epg.txt"), "")
+        Feld(Of CheckBox)(form, "entferne00check").Checked = True
+        Rufe(form, "erstellexml", serie, Path.Combine(serie, "Folge_02.xml"), "", Path.Combine(serie, "Folge_02.ts"))
+        Assert.Contains("<epgtitle>Film Eins</epgtitle>", File.ReadAllText(Path.Combine(serie, "Folge.xml")))
         form.Close()
     End Sub
 
@@ -111,6 +119,10 @@ Public Class AufnahmenTests
         Assert.Equal(xini, Feld(Of String)(form, "pxinipfad"))
         Rufe(form, "inispeichern")
         Assert.Equal(xini, New IniReader(IniPfad).ReadString("Standard", "PX-Pfad zur Alternativen ini"))
+        ' A network share keeps its leading double backslash when the folder dialog is cancelled.
+        form.GetType().GetField("archivpfad", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(form, "\\server\share\")
+        Rufe(form, "ArchivpfadbuttonClick")
+        Assert.Equal("\\server\share\", Feld(Of String)(form, "archivpfad"))
         form.Close()
     End Sub
 

@@ -115,6 +115,11 @@ Public Class BoxTests
         Assert.EndsWith("</sat>" & vbLf & "</zapit>" & vbLf, xml)
         Dim dokument = System.Xml.Linq.XDocument.Parse(xml)
         Assert.Equal(1, dokument.Descendants("channel").Count())
+        ' A box that does not answer leaves the file as it was.
+        Feld(Of TextBox)(form, "BoxIP").Text = "127.0.0.1:1"
+        Klicke(form, "erstellemyservices")
+        Assert.Contains("Fehler bei Boxverbindung", Status(form))
+        Assert.Equal(xml, File.ReadAllText(Path.Combine(form.mydir, "myservices.xml")))
         form.Close()
     End Sub
 
@@ -158,12 +163,16 @@ Public Class BoxTests
                                     ini.Write("Profil 1", "Pfad zu JtG", ordner)
                                     ini.Write("Standard", "PIDs bearbeiten", "True")
                                 End Sub)
+        Dim ohneWahl As Exception = Nothing
         Antworte(Sub(f)
                      Dim liste = CType(f, mguide2.Form1)
+                     ' Taking with nothing selected keeps the list open.
+                     ohneWahl = Record.Exception(Sub() Rufe(liste, "KlnehmenClick"))
                      liste.listBox1.SelectedIndex = 0
                      Rufe(liste, "KlnehmenClick")
                  End Sub)
         Klicke(form, "dbkanalliste")
+        Assert.Null(ohneWahl)
         Assert.Equal("100850001", Feld(Of TextBox)(form, "dbkanalid").Text)
         Assert.Equal("Das Erste", Feld(Of TextBox)(form, "dbkanalname").Text)
         Assert.Equal("255", Feld(Of TextBox)(form, "dbvpid").Text)

@@ -69,6 +69,14 @@ Public Class DatenbankTests
         Klicke(form, "dbupdate")
         Assert.Equal({"100850001|Das Erste|300|256|257|0", "10085000a|Sportkanal|511|512|0|0"}, Pids())
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is mguide2.Form2)
+        ' An edit that repeats another row's id fails and leaves every row in place.
+        Feld(Of DataGrid)(form, "dataGrid1").CurrentRowIndex = 0
+        Rufe(form, "DataGrid1Click")
+        Feld(Of TextBox)(form, "dbkanalid").Text = "10085000a"
+        Klicke(form, "dbupdate")
+        Assert.Contains("Fehler beim Datenbankupdate(Pids)", Status(form))
+        Assert.Equal({"100850001|Das Erste|300|256|257|0", "10085000a|Sportkanal|511|512|0|0"}, Pids())
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is mguide2.Form2)
         form.Close()
     End Sub
 

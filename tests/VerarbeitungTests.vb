@@ -34,6 +34,10 @@ Public Class VerarbeitungTests
         Dim erster As Date = New Date(Today.Year, Today.Month, 1).AddMonths(1)
         Assert.Contains("Sender A: " & erster.ToString("dd.MM.") & "/01:30", Bereinigt())
         Assert.DoesNotContain("Fehler", Status(form))
+        ' The input is free again, and its last line is kept when no empty line follows it.
+        File.WriteAllText(eingabe, Monatsende().TrimEnd())
+        Klicke(form, "prozess")
+        Assert.EndsWith("Beschreibung von Film 4." & Environment.NewLine, Bereinigt())
         form.Close()
     End Sub
 
@@ -96,6 +100,16 @@ Public Class VerarbeitungTests
         Klicke(form, "prozess")
         Assert.Equal("Die Datei wurde nicht gefunden!", Meldungen.Last())
         form.Close()
+        ' Without "Nutze Downloadausgabe" the profile's zipped input file is unpacked and read.
+        Dim zip = Path.Combine(ordner, "eigene.zip")
+        Zippe(zip, "eigene.txt", Mguide(Sendung("Sender Z", Now)))
+        form = Online(inhalt, Sub(ini)
+                                  ini.Write("Profil 1", "Nutze Downloadausgabe", " 0")
+                                  ini.Write("Profil 1", "Pfad zur Eingabedatei", zip)
+                              End Sub)
+        Klicke(form, "prozess")
+        Assert.Contains("Sender Z: ", Bereinigt())
+        form.Close()
     End Sub
 
     <Fact>
@@ -132,6 +146,8 @@ Public Class VerarbeitungTests
         Dim mdb = InternMdb(ordner)
         Dim guide = Mguide(Sendung("Sender A", Now.AddHours(-2)), Sendung("Sender A", Now.AddDays(1)), _
                                           Sendung("Sender B", Now.AddDays(1).AddHours(2)), Sendung("Sender A", Now.AddDays(2)))
+        ' Three empty lines after the first broadcast, and a description of 1100 characters.
+        guide = guide.Insert(guide.IndexOf(vbCrLf & vbCrLf), vbCrLf & vbCrLf).Replace("Beschreibung von Film 2.", New String("x"c, 1100))
         Dim form = Online(Text.Encoding.UTF8.GetBytes(guide), Sub(ini)
                                                                   ini.Write("Profil 1", "intern.mdb bearbeiten", "True")
                                                                   ini.Write("Profil 1", "Block beginnt mit", "Sender B")
@@ -168,5 +184,12 @@ Public Class VerarbeitungTests
         Assert.True(File.Exists(Path.Combine(ordner, "Profil 2.txt.aus")))
         Assert.Contains("Start mit folgenden Parametern: auto /p1;2", File.ReadAllText(log))
         Assert.Contains("Profilbearbeitung ""Profil 2"" beendet", File.ReadAllText(log))
+        ' "auto" alone takes profile 1 only, without waiting on further entries.
+        Dim uhr = Stopwatch.StartNew()
+        Using p = Process.Start(New ProcessStartInfo("mono", """" & programm & """ auto") With {.UseShellExecute = False})
+            Assert.True(p.WaitForExit(120000))
+        End Using
+        Assert.Contains("Keine Profilangabe! Setze Profil:1", File.ReadAllText(log))
+        Assert.InRange(uhr.Elapsed.TotalSeconds, 0, 15)
     End Sub
 End Class

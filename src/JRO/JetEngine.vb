@@ -39,12 +39,21 @@ End Interface
 Public Interface IReplica
 
     ''' <summary>
+    ''' The connection property takes the first three slots: its put-by-reference accessor with a
+    ''' dispatch pointer, its put accessor with a VARIANT, and its getter.
+    ''' </summary>
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall), System.Runtime.CompilerServices.SpecialName(), System.Runtime.InteropServices.DispId(1610743808)> _
+    Sub set_ActiveConnection(<System.Runtime.InteropServices.InAttribute(), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByVal ppconn As Object)
+
+    ''' <summary>
     ''' SpecialName marks this as a property put accessor exposed as a plain method. The argument is
-    ''' marshalled as a VARIANT, so its runtime type decides what reaches the engine. No getter is
-    ''' declared, so the active connection cannot be read back through this interface.
+    ''' marshalled as a VARIANT, so its runtime type decides what reaches the engine.
     ''' </summary>
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall), System.Runtime.CompilerServices.SpecialName(), System.Runtime.InteropServices.DispId(1610743808)> _
     Sub let_ActiveConnection(<System.Runtime.InteropServices.InAttribute(), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)> ByVal ppconn As Object)
+
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall), System.Runtime.CompilerServices.SpecialName(), System.Runtime.InteropServices.DispId(1610743808)> _
+    Function get_ActiveConnection() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> Object
 
     <System.Runtime.InteropServices.DispId(1610743811)> _
     Property ConflictFunction() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
@@ -156,8 +165,16 @@ Public Class ReplicaClass
     Implements Replica
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall), System.Runtime.CompilerServices.SpecialName(), System.Runtime.InteropServices.DispId(1610743808)> _
+    Public Overridable Sub set_ActiveConnection(<System.Runtime.InteropServices.InAttribute(), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> ByVal ppconn As Object) Implements IReplica.set_ActiveConnection
+    End Sub
+
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall), System.Runtime.CompilerServices.SpecialName(), System.Runtime.InteropServices.DispId(1610743808)> _
     Public Overridable Sub let_ActiveConnection(<System.Runtime.InteropServices.InAttribute(), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)> ByVal ppconn As Object) Implements IReplica.let_ActiveConnection
     End Sub
+
+    <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall), System.Runtime.CompilerServices.SpecialName(), System.Runtime.InteropServices.DispId(1610743808)> _
+    Public Overridable Function get_ActiveConnection() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> Object Implements IReplica.get_ActiveConnection
+    End Function
 
     ''' <summary>
     ''' Each accessor carries its own InternalCall and DispId. Get and Set share the property's
