@@ -198,6 +198,7 @@ Partial Public Class MainForm
         Statusakt("Download von: " & vbCrLf & movieguideurl)
         Refresh()
         progressBar1.Value = 0
+        Dim objFileStream As System.IO.FileStream = Nothing
         Try
             Dim myHttpWebRequest As System.Net.HttpWebRequest = System.Net.WebRequest.Create(movieguideurl) '--> Url
             myHttpWebRequest.Timeout = 15000
@@ -236,7 +237,6 @@ Partial Public Class MainForm
 
             Dim objBinaryWriter As System.IO.BinaryWriter
             Dim objBinaryReader As System.IO.BinaryReader
-            Dim objFileStream As System.IO.FileStream
             ' FileMode.Create overwrites an earlier download at this path.
             objFileStream = New System.IO.FileStream(lokalpfad.Text, IO.FileMode.Create)
             objBinaryReader = New System.IO.BinaryReader(myHttpWebResponse.GetResponseStream)
@@ -258,6 +258,8 @@ Partial Public Class MainForm
             Statusakt("Download erfolgreich")
             erfolg = True
         Catch ex As Exception
+            ' A download that breaks off leaves the local file closed.
+            If objFileStream IsNot Nothing Then objFileStream.Close()
             ' A missing file is recognised only by "404" appearing in the exception text.
             If InStr(1, ex.Message, "404") > 0 Then
                 MessageBox.Show("Die Datei wurde nicht gefunden!", "Nicht gefunden", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)

@@ -477,6 +477,7 @@ Partial Public Class MainForm
     
 	  Dim z As Integer = 0
 	  Dim kanald() As String
+	  Dim transaktion As OleDb.OleDbTransaction = Nothing
 	  While strim.Peek <> -1
 		   		   If z >= kanalids.Length - 1 Then ReDim Preserve kanalids(z + 1), kanalnames(z + 1), vpids(z + 1), apids1(z + 1), apids2(z + 1), apids3(z + 1)
 		   		   kanald = getcsv(strim.ReadLine)
@@ -496,6 +497,11 @@ Partial Public Class MainForm
         	 	Case Windows.Forms.DialogResult.Yes
 			Case Windows.Forms.DialogResult.No
 				thedbcon.Open() 
+				' Replacing runs in one transaction: closing the connection without Commit after a
+				' failed insert rolls the delete back.
+				transaktion = thedbcon.BeginTransaction()
+				thedbcmdd.Transaction = transaktion
+				thedbcmdi.Transaction = transaktion
 		 		thedbcmdd.ExecuteNonQuery()
 				Case Windows.Forms.DialogResult.Cancel
 				 strim.Close()
@@ -518,6 +524,7 @@ Partial Public Class MainForm
                  thedbcmdi.ExecuteNonQuery()
                  z += 1
                  End While
+                 If transaktion IsNot Nothing Then transaktion.Commit()
                  thedbcon.Close() 'verbindung schliessen
                  strim.Close()
 			   	 dblesen.PerformClick()

@@ -97,6 +97,13 @@ Public Class DatenbankTests
         Antworte(Datei(csv), Taste(DialogResult.No))
         Klicke(form, "dbimport")
         Assert.Equal({"100850001|Das Erste|255|256|257|0", "10085000a|Sportkanal|511|512|0|0"}, Pids())
+        ' Replacing with a file that repeats an id stops and keeps the rows that were there.
+        Dim doppelt = Path.Combine(ordner, "doppelt.csv")
+        File.WriteAllText(doppelt, "5;Eins;1;2;3;4" & vbCrLf & "5;Zwei;1;2;3;4" & vbCrLf)
+        Antworte(Datei(doppelt), Taste(DialogResult.No), Taste(DialogResult.OK))
+        Klicke(form, "dbimport")
+        Assert.Equal("Die Werte sind nicht eindeutig! Import abgebrochen!", Meldungen.Last())
+        Assert.Equal({"100850001|Das Erste|255|256|257|0", "10085000a|Sportkanal|511|512|0|0"}, Pids())
         form.Close()
     End Sub
 
