@@ -111,7 +111,7 @@ Public Class AufnahmenTests
 
     <Fact>
     Public Sub PfadDialogBehaeltDieWahl()
-        Dim form = Starte()
+        Dim form = Starte(Sub(ini) ini.Write("Profil 1", "Pfad zum Archiv", "\\server\share\"))
         Dim xini = Path.Combine(ordner, "X.ini")
         File.WriteAllText(xini, "")
         Antworte(Datei(xini))
@@ -120,7 +120,6 @@ Public Class AufnahmenTests
         Rufe(form, "inispeichern")
         Assert.Equal(xini, New IniReader(IniPfad).ReadString("Standard", "PX-Pfad zur Alternativen ini"))
         ' A network share keeps its leading double backslash when the folder dialog is cancelled.
-        form.GetType().GetField("archivpfad", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(form, "\\server\share\")
         Rufe(form, "ArchivpfadbuttonClick")
         Assert.Equal("\\server\share\", Feld(Of String)(form, "archivpfad"))
         form.Close()
