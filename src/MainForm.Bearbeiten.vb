@@ -107,28 +107,27 @@ Partial Public Class MainForm
             sr = New StreamReader(eingabedatei.Text)  ' Textdatei zum Lesen öffnen
             Dim sw As New StreamWriter(ausgabedatei.Text, False, Encoding.Default) 'Textdatei zum schreiben öffnen
             Dim Line As String = sr.ReadLine 'Zeile laden
-            Dim temp1 As Integer = 0
-            Dim lemperzel As Integer
+            Dim gelesen As Integer = 0
+            Dim datensatz As Integer
             ' VB bounds are inclusive, so there are sachanzneu + 1 rows, and the 8 columns are
             ' indexed 0 to 7, one per record line.
             Dim sendungenarr(,) As String = New String(sachanzneu, 7) {}
-            Dim sendervornamenneu(sachanzneu) As String
+            Dim sendernamenarr(sachanzneu) As String
             Dim sendunganfang(sachanzneu) As DateTime
             Dim sendungendeV(sachanzneu) As DateTime
             Dim episodengenrearrneu(sachanzneu) As String
-            Dim nebentitelarr(sachanzneu) As String
+            Dim titelarr(sachanzneu) As String
             Dim tonoptionenarr(sachanzneu) As String
             Dim beschreiben1arr(sachanzneu) As String
             Dim beschreiben2arr(sachanzneu) As String
             Dim beschreiben3arr(sachanzneu) As String
             Dim beschreiben4arr(sachanzneu) As String
-            Dim dessieler_arr(sachanzneu) As String
+            Dim darstellerarr(sachanzneu) As String
             Dim genrearr(sachanzneu) As String
             Dim produktionarr(sachanzneu) As String
             Dim laengearr2(sachanzneu) As String
             Dim Gesamtlaenge(sachanzneu) As Integer
-            Dim splitzeichen As String = ";"
-            Dim sparr() As String = suchenach.Text.Split(splitzeichen.ToCharArray())
+            Dim sparr() As String = suchenach.Text.Split(";"c)
             ' The current system year is used both for the leap-year test and as the year of
             ' every broadcast start.
             Dim akt_jahr As Decimal = Val(Format(Now, "yyyy"))
@@ -139,19 +138,19 @@ Partial Public Class MainForm
             Do
                 Application.DoEvents()
 
-                Dim umbrechen As String
-                Dim text_1 As Integer
+                Dim minutentext As String
+                Dim minuten As Integer
                 Dim timestr1 As String
                 Dim timestr2 As String
-                Dim lfsdf As String
+                Dim dauer As String
                 ' A duration such as "- Länge: 95 Minuten" becomes "- Länge: 01:35 Stunden".
                 ' The last 11 characters hold the number. The ":" is blanked so that a form
                 ' without a space after the colon still gives a number to Val.
                 If InStr(Line, "- Länge:") And Microsoft.VisualBasic.Right(Line, 7) = "Minuten" Then
-                    umbrechen = Microsoft.VisualBasic.Right(Line, 11)
-                    text_1 = Val(Replace(Microsoft.VisualBasic.Left(umbrechen, 4), ":", " "))
-                    timestr1 = Int(text_1 / 60)
-                    timestr2 = text_1 - (Int(text_1 / 60) * 60)
+                    minutentext = Microsoft.VisualBasic.Right(Line, 11)
+                    minuten = Val(Replace(Microsoft.VisualBasic.Left(minutentext, 4), ":", " "))
+                    timestr1 = Int(minuten / 60)
+                    timestr2 = minuten - (Int(minuten / 60) * 60)
                     If Len(timestr1) < 2 Then
                         timestr1 = "0" & timestr1
                     End If
@@ -160,65 +159,65 @@ Partial Public Class MainForm
                     End If
                     ' Hours and minutes are always two digits each, so the parser below can
                     ' take Left 2 and Right 2 of "hh:mm".
-                    lfsdf = " " & timestr1 & ":" & timestr2 & " Stunden"
-                    If Len(lfsdf) < 14 Then
-                        lfsdf = " " & lfsdf
+                    dauer = " " & timestr1 & ":" & timestr2 & " Stunden"
+                    If Len(dauer) < 14 Then
+                        dauer = " " & dauer
                     End If
-                    Line = Replace(Line, umbrechen, "")
+                    Line = Replace(Line, minutentext, "")
                     ' If the cut-off part contained the colon, Replace removed it from the
                     ' line, so it is added back here.
-                    If InStr(umbrechen, ":") <> 0 Then
-                        Line = Replace(Line, "- Länge", "- Länge:") & lfsdf
+                    If InStr(minutentext, ":") <> 0 Then
+                        Line = Replace(Line, "- Länge", "- Länge:") & dauer
                     Else
-                        Line = Replace(Line, "- Länge: ", "- Länge:") & lfsdf
+                        Line = Replace(Line, "- Länge: ", "- Länge:") & dauer
                     End If
                 End If
 
-                Dim zielstr As String
-                Dim fdsf As String 'Hilfestrings
+                Dim zeitangabe As String
+                Dim sendetag As String 'Hilfestrings
                 Dim monat As String
-                Dim date1 As String
+                Dim stunde As String
                 Dim newzeile As String
                 ' And is bitwise here: True is -1, so the position from InStr survives only
                 ' when the format was recognised, and is 0 otherwise.
                 If (InStr(Line, "./") And (erkmguide_d_s = True)) <> 0 Then
                     ' The header ends in dd.MM./HH:mm, which is exactly 12 characters: day,
                     ' month, and after "./" the hour and the minutes.
-                    zielstr = Microsoft.VisualBasic.Right(Line, 12)
-                    fdsf = Microsoft.VisualBasic.Left(zielstr, 2)
-                    monat = Mid(zielstr, 4, 2)
-                    date1 = Mid(zielstr, 8, 2)
+                    zeitangabe = Microsoft.VisualBasic.Right(Line, 12)
+                    sendetag = Microsoft.VisualBasic.Left(zeitangabe, 2)
+                    monat = Mid(zeitangabe, 4, 2)
+                    stunde = Mid(zeitangabe, 8, 2)
                     fehlerzeile = 0
-                    If (monat = "01") And (fdsf = "31") Then fehlerzeile = 1 'januar
+                    If (monat = "01") And (sendetag = "31") Then fehlerzeile = 1 'januar
                     ' A 28 in February counts as month end only outside a leap year. The leap
                     ' year is taken from the current system year, not from the listing.
-                    If (monat = "02") And (fdsf = "28") And (isschalt = False) Then fehlerzeile = 1 'februar 28 tage
-                    If (monat = "02") And (fdsf = "29") Then fehlerzeile = 1 'februar 29 tage
-                    If (monat = "03") And (fdsf = "31") Then fehlerzeile = 1
-                    If (monat = "04") And (fdsf = "30") Then fehlerzeile = 1
-                    If (monat = "05") And (fdsf = "31") Then fehlerzeile = 1
-                    If (monat = "06") And (fdsf = "30") Then fehlerzeile = 1
-                    If (monat = "07") And (fdsf = "31") Then fehlerzeile = 1
-                    If (monat = "08") And (fdsf = "31") Then fehlerzeile = 1
-                    If (monat = "09") And (fdsf = "30") Then fehlerzeile = 1
-                    If (monat = "10") And (fdsf = "31") Then fehlerzeile = 1
-                    If (monat = "11") And (fdsf = "30") Then fehlerzeile = 1
-                    If (monat = "12") And (fdsf = "31") Then fehlerzeile = 1
+                    If (monat = "02") And (sendetag = "28") And (isschalt = False) Then fehlerzeile = 1 'februar 28 tage
+                    If (monat = "02") And (sendetag = "29") Then fehlerzeile = 1 'februar 29 tage
+                    If (monat = "03") And (sendetag = "31") Then fehlerzeile = 1
+                    If (monat = "04") And (sendetag = "30") Then fehlerzeile = 1
+                    If (monat = "05") And (sendetag = "31") Then fehlerzeile = 1
+                    If (monat = "06") And (sendetag = "30") Then fehlerzeile = 1
+                    If (monat = "07") And (sendetag = "31") Then fehlerzeile = 1
+                    If (monat = "08") And (sendetag = "31") Then fehlerzeile = 1
+                    If (monat = "09") And (sendetag = "30") Then fehlerzeile = 1
+                    If (monat = "10") And (sendetag = "31") Then fehlerzeile = 1
+                    If (monat = "11") And (sendetag = "30") Then fehlerzeile = 1
+                    If (monat = "12") And (sendetag = "31") Then fehlerzeile = 1
                     ' Hours before 06 belong to the previous listing day, so the day is moved
                     ' on by one. For example 14.03./02:15 becomes 15.03./02:15, and
                     ' 31.12./01:30 becomes 01.01./01:30.
-                    If Val(date1) < 6 Then
+                    If Val(stunde) < 6 Then
                         If fehlerzeile = 1 Then 'fehlerzeile- Wert von wenn folgetag 1.tag eines neuen monats ist
                             monat = Val(monat) + 1
                             If monat = "13" Then monat = "01"
                             If Len(monat) < 2 Then monat = "0" & monat
-                            fdsf = "01" 'hier wird tag auf 1 gasetzt wo sonst 31 für einen 1den des nächsten monats steht
+                            sendetag = "01" 'hier wird tag auf 1 gasetzt wo sonst 31 für einen 1den des nächsten monats steht
                         Else
-                            fdsf = Val(fdsf) + 1
-                            If Len(fdsf) < 2 Then fdsf = "0" & fdsf
+                            sendetag = Val(sendetag) + 1
+                            If Len(sendetag) < 2 Then sendetag = "0" & sendetag
                         End If
-                        newzeile = fdsf & "." & monat & "./" & date1 & ":" & Microsoft.VisualBasic.Right(zielstr, 2)
-                        Line = Replace(Line, zielstr, newzeile)
+                        newzeile = sendetag & "." & monat & "./" & stunde & ":" & Microsoft.VisualBasic.Right(zeitangabe, 2)
+                        Line = Replace(Line, zeitangabe, newzeile)
                     End If
                 End If
                 sw.WriteLine(Line)
@@ -257,104 +256,104 @@ Partial Public Class MainForm
                 ' A malformed record, such as a header without a colon, makes Left get a
                 ' negative length and throw. That ends the whole run here.
                 Try
-                    Dim mena As Integer
+                    Dim beschreibunglaenge As Integer
                     ' Each record has up to eight lines. 0 is "Sender: dd.MM./HH:mm", 1 the
                     ' title, 2 episode, genre and length, 3 production, 4 picture and sound
                     ' formats, 5 actors, 6 the description and 7 the empty separator.
-                    For lemperzel = 0 To sachanzneu - 1
-                        temp1 += 1
+                    For datensatz = 0 To sachanzneu - 1
+                        gelesen += 1
                         Application.DoEvents()
                         az = 0
                         Do
-                            sendungenarr(lemperzel, az) = sr.ReadLine() ' nacheinander wird die datei zeilenweise gelesen 
-                            If az = 6 And sendungenarr(lemperzel, az) + "----" = "----" Then
-                                sendungenarr(lemperzel, az) = "Keine Beschreibung vorhanden!(MovieGuider)"
+                            sendungenarr(datensatz, az) = sr.ReadLine() ' nacheinander wird die datei zeilenweise gelesen 
+                            If az = 6 And sendungenarr(datensatz, az) + "----" = "----" Then
+                                sendungenarr(datensatz, az) = "Keine Beschreibung vorhanden!(MovieGuider)"
                             End If
                             Select Case az
                                 Case 0
-                                    sendervornamenneu(lemperzel) = Microsoft.VisualBasic.Left(sendungenarr(lemperzel, az), InStr(sendungenarr(lemperzel, az), ":") - 1)
+                                    sendernamenarr(datensatz) = Microsoft.VisualBasic.Left(sendungenarr(datensatz, az), InStr(sendungenarr(datensatz, az), ":") - 1)
                                     ' The part after "Sender: " is cut to "dd.MM.", then the
                                     ' current year and HH:mm are added. For example "14.03." &
                                     ' year & " 20:15". The implicit conversion to DateTime
                                     ' relies on the current culture reading the day first.
-                                    sendunganfang(lemperzel) = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Right(sendungenarr(lemperzel, az), Len(sendungenarr(lemperzel, az)) - (InStr(sendungenarr(lemperzel, az), ":") + 1)), 6) & akt_jahr & " " & Microsoft.VisualBasic.Right(sendungenarr(lemperzel, az), 5)
-                                    If lemperzel > 0 Then
+                                    sendunganfang(datensatz) = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Right(sendungenarr(datensatz, az), Len(sendungenarr(datensatz, az)) - (InStr(sendungenarr(datensatz, az), ":") + 1)), 6) & akt_jahr & " " & Microsoft.VisualBasic.Right(sendungenarr(datensatz, az), 5)
+                                    If datensatz > 0 Then
                                         ' A start earlier than the previous one means the
                                         ' listing crossed New Year, so a year is added. The
                                         ' comparison is made against the already adjusted
                                         ' previous start, so every later record keeps the new
                                         ' year. The listing must be in time order for this to
                                         ' work.
-                                        If sendunganfang(lemperzel) < sendunganfang(lemperzel - 1) Then sendunganfang(lemperzel) = DateAdd(DateInterval.Year, 1, sendunganfang(lemperzel))
+                                        If sendunganfang(datensatz) < sendunganfang(datensatz - 1) Then sendunganfang(datensatz) = DateAdd(DateInterval.Year, 1, sendunganfang(datensatz))
                                     End If
                                 Case 1
-                                    nebentitelarr(lemperzel) = Replace(sendungenarr(lemperzel, az), "Titel: ", "")
+                                    titelarr(datensatz) = Replace(sendungenarr(datensatz, az), "Titel: ", "")
 
 
                                 Case 2
-                                    episodengenrearrneu(lemperzel) = Replace(Microsoft.VisualBasic.Left(sendungenarr(lemperzel, az), InStr(sendungenarr(lemperzel, az), "- Genre:")), "Episode: ", "")
-                                    genrearr(lemperzel) = Microsoft.VisualBasic.Right(sendungenarr(lemperzel, az), Len(sendungenarr(lemperzel, az)) - InStr(sendungenarr(lemperzel, az), "- Genre:") - 1)
-                                    genrearr(lemperzel) = Replace(Microsoft.VisualBasic.Left(genrearr(lemperzel), InStr(genrearr(lemperzel), "- Länge:") - 1), "Genre: ", "")
-                                    laengearr2(lemperzel) = Replace(Microsoft.VisualBasic.Right(sendungenarr(lemperzel, az), Len(sendungenarr(lemperzel, az)) - InStr(sendungenarr(lemperzel, az), "Länge:") + 1), "Länge: ", "")
-                                    laengearr2(lemperzel) = Replace(laengearr2(lemperzel), " Stunden", "")
+                                    episodengenrearrneu(datensatz) = Replace(Microsoft.VisualBasic.Left(sendungenarr(datensatz, az), InStr(sendungenarr(datensatz, az), "- Genre:")), "Episode: ", "")
+                                    genrearr(datensatz) = Microsoft.VisualBasic.Right(sendungenarr(datensatz, az), Len(sendungenarr(datensatz, az)) - InStr(sendungenarr(datensatz, az), "- Genre:") - 1)
+                                    genrearr(datensatz) = Replace(Microsoft.VisualBasic.Left(genrearr(datensatz), InStr(genrearr(datensatz), "- Länge:") - 1), "Genre: ", "")
+                                    laengearr2(datensatz) = Replace(Microsoft.VisualBasic.Right(sendungenarr(datensatz, az), Len(sendungenarr(datensatz, az)) - InStr(sendungenarr(datensatz, az), "Länge:") + 1), "Länge: ", "")
+                                    laengearr2(datensatz) = Replace(laengearr2(datensatz), " Stunden", "")
                                     ' "01:35" gives 1 * 60 + 35 = 95 minutes. This only holds
                                     ' for the fixed two-digit hh:mm written during cleanup.
-                                    Gesamtlaenge(lemperzel) = (Val(Microsoft.VisualBasic.Left(laengearr2(lemperzel), 2)) * 60) + Val(Microsoft.VisualBasic.Right(laengearr2(lemperzel), 2))
+                                    Gesamtlaenge(datensatz) = (Val(Microsoft.VisualBasic.Left(laengearr2(datensatz), 2)) * 60) + Val(Microsoft.VisualBasic.Right(laengearr2(datensatz), 2))
                                     ' The end is the start plus the length. For example 20:15
                                     ' plus 95 minutes gives 21:50.
-                                    sendungendeV(lemperzel) = DateAdd(DateInterval.Minute, Gesamtlaenge(lemperzel), sendunganfang(lemperzel))
+                                    sendungendeV(datensatz) = DateAdd(DateInterval.Minute, Gesamtlaenge(datensatz), sendunganfang(datensatz))
                                 Case 3
-                                    produktionarr(lemperzel) = sendungenarr(lemperzel, az)
+                                    produktionarr(datensatz) = sendungenarr(datensatz, az)
                                 Case 4
-                                    tonoptionenarr(lemperzel) = Replace(sendungenarr(lemperzel, az), "Bild- und Tonformate: ", "")
+                                    tonoptionenarr(datensatz) = Replace(sendungenarr(datensatz, az), "Bild- und Tonformate: ", "")
                                 Case 5
-                                    dessieler_arr(lemperzel) = Replace(sendungenarr(lemperzel, az), "Darsteller: ", "")
+                                    darstellerarr(datensatz) = Replace(sendungenarr(datensatz, az), "Darsteller: ", "")
                                 Case 6
-                                    mena = Len(sendungenarr(lemperzel, az))
+                                    beschreibunglaenge = Len(sendungenarr(datensatz, az))
                                     ' The description is cut into parts of 112 characters for
                                     ' the first three columns and up to 255 for the fourth, so
                                     ' at most 591 characters are kept. For example 300
                                     ' characters give 112, 112 and 76, and the fourth part is
                                     ' a single space. Unused parts are set to " ", not left
                                     ' empty.
-                                    If mena >= 0 And mena <= 112 Then
-                                        beschreiben1arr(lemperzel) = sendungenarr(lemperzel, az)
-                                        beschreiben2arr(lemperzel) = " "
-                                        beschreiben3arr(lemperzel) = " "
-                                        beschreiben4arr(lemperzel) = " "
+                                    If beschreibunglaenge >= 0 And beschreibunglaenge <= 112 Then
+                                        beschreiben1arr(datensatz) = sendungenarr(datensatz, az)
+                                        beschreiben2arr(datensatz) = " "
+                                        beschreiben3arr(datensatz) = " "
+                                        beschreiben4arr(datensatz) = " "
                                     End If
-                                    If mena >= 113 And mena <= 224 Then
-                                        beschreiben1arr(lemperzel) = Microsoft.VisualBasic.Left(sendungenarr(lemperzel, az), 112)
-                                        Dim L As Integer = Len(sendungenarr(lemperzel, az))
-                                        beschreiben2arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 113, L - 112)
-                                        beschreiben3arr(lemperzel) = " "
-                                        beschreiben4arr(lemperzel) = " "
+                                    If beschreibunglaenge >= 113 And beschreibunglaenge <= 224 Then
+                                        beschreiben1arr(datensatz) = Microsoft.VisualBasic.Left(sendungenarr(datensatz, az), 112)
+                                        Dim L As Integer = Len(sendungenarr(datensatz, az))
+                                        beschreiben2arr(datensatz) = Mid(sendungenarr(datensatz, az), 113, L - 112)
+                                        beschreiben3arr(datensatz) = " "
+                                        beschreiben4arr(datensatz) = " "
                                     End If
-                                    If mena >= 225 And mena <= 336 Then
-                                        beschreiben1arr(lemperzel) = Microsoft.VisualBasic.Left(sendungenarr(lemperzel, az), 112)
-                                        beschreiben2arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 113, 112)
-                                        Dim L As Integer = Len(sendungenarr(lemperzel, az))
-                                        beschreiben3arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 225, L - 224)
-                                        beschreiben4arr(lemperzel) = " "
+                                    If beschreibunglaenge >= 225 And beschreibunglaenge <= 336 Then
+                                        beschreiben1arr(datensatz) = Microsoft.VisualBasic.Left(sendungenarr(datensatz, az), 112)
+                                        beschreiben2arr(datensatz) = Mid(sendungenarr(datensatz, az), 113, 112)
+                                        Dim L As Integer = Len(sendungenarr(datensatz, az))
+                                        beschreiben3arr(datensatz) = Mid(sendungenarr(datensatz, az), 225, L - 224)
+                                        beschreiben4arr(datensatz) = " "
                                     End If
-                                    If mena >= 337 And mena <= 448 Then
-                                        beschreiben1arr(lemperzel) = Microsoft.VisualBasic.Left(sendungenarr(lemperzel, az), 112)
-                                        beschreiben2arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 113, 112)
-                                        beschreiben3arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 225, 112)
+                                    If beschreibunglaenge >= 337 And beschreibunglaenge <= 448 Then
+                                        beschreiben1arr(datensatz) = Microsoft.VisualBasic.Left(sendungenarr(datensatz, az), 112)
+                                        beschreiben2arr(datensatz) = Mid(sendungenarr(datensatz, az), 113, 112)
+                                        beschreiben3arr(datensatz) = Mid(sendungenarr(datensatz, az), 225, 112)
                                         Dim L As Integer
-                                        L = Len(sendungenarr(lemperzel, az))
-                                        beschreiben4arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 337, L - 336)
+                                        L = Len(sendungenarr(datensatz, az))
+                                        beschreiben4arr(datensatz) = Mid(sendungenarr(datensatz, az), 337, L - 336)
                                     End If
-                                    If mena >= 449 Then
-                                        beschreiben1arr(lemperzel) = Microsoft.VisualBasic.Left(sendungenarr(lemperzel, az), 112)
-                                        beschreiben2arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 113, 112)
-                                        beschreiben3arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 225, 112)
-                                        beschreiben4arr(lemperzel) = Mid(sendungenarr(lemperzel, az), 337, 255)
+                                    If beschreibunglaenge >= 449 Then
+                                        beschreiben1arr(datensatz) = Microsoft.VisualBasic.Left(sendungenarr(datensatz, az), 112)
+                                        beschreiben2arr(datensatz) = Mid(sendungenarr(datensatz, az), 113, 112)
+                                        beschreiben3arr(datensatz) = Mid(sendungenarr(datensatz, az), 225, 112)
+                                        beschreiben4arr(datensatz) = Mid(sendungenarr(datensatz, az), 337, 255)
                                     End If
                                     ' An empty description line is already the separator.
                                     ' Reading stops here so the next record starts on its
                                     ' header line and does not drift by one line.
-                                    If sendungenarr(lemperzel, az) = "Keine Beschreibung vorhanden!(MovieGuider)" Then
+                                    If sendungenarr(datensatz, az) = "Keine Beschreibung vorhanden!(MovieGuider)" Then
                                         Exit Do
                                     End If
                             End Select
@@ -363,10 +362,10 @@ Partial Public Class MainForm
                                 Exit Do
                             End If
                         Loop
-                        progressBar1.Value = lemperzel
+                        progressBar1.Value = datensatz
                         progressBar1.Update()
                     Next
-                    Statusakt(lemperzel & " Datensatzvariablen erstellt!")
+                    Statusakt(datensatz & " Datensatzvariablen erstellt!")
                     progressBar1.Value = 0
                     progressBar1.Update()
                 Catch f As Exception
@@ -382,102 +381,102 @@ Partial Public Class MainForm
             'Arrays auslesen und den neuen Ausgabedateien zuweisen ----------------------------------------------------------------------
             '******************************************************************************************************************************
             If erkmguide_d_s = True And splitcheck.Checked = True Then
-                Dim datenz_sendungenjahzeiten(3) As DateTime
+                Dim zeitgrenzen(3) As DateTime
                 Dim letztsuchpunkt(3) As Integer
                 Dim Sendungarraypunkt As Integer
                 Try
-                    datenz_sendungenjahzeiten(0) = sendunganfang(0)
+                    zeitgrenzen(0) = sendunganfang(0)
                     ' The first boundary is the first broadcast. The second is 05:58:59 on the
                     ' 1st of the next month, matching the rule above that hours before 06
                     ' belong to the previous listing day. The third and fourth boundaries are
                     ' one and two months after the second.
-                    datenz_sendungenjahzeiten(1) = "01." & Format(DateAdd(DateInterval.Month, 1, sendunganfang(0)), "MM") & "." & Format(DateAdd(DateInterval.Month, 1, sendunganfang(0)), "yyyy") & " 05:58:59"  'setzen der zeiten für das splitten
-                    datenz_sendungenjahzeiten(2) = DateAdd(DateInterval.Month, 1, datenz_sendungenjahzeiten(1))
-                    datenz_sendungenjahzeiten(3) = DateAdd(DateInterval.Month, 2, datenz_sendungenjahzeiten(1))
-                    Dim dateanpassung As DateTime
+                    zeitgrenzen(1) = "01." & Format(DateAdd(DateInterval.Month, 1, sendunganfang(0)), "MM") & "." & Format(DateAdd(DateInterval.Month, 1, sendunganfang(0)), "yyyy") & " 05:58:59"  'setzen der zeiten für das splitten
+                    zeitgrenzen(2) = DateAdd(DateInterval.Month, 1, zeitgrenzen(1))
+                    zeitgrenzen(3) = DateAdd(DateInterval.Month, 2, zeitgrenzen(1))
+                    Dim sendestart As DateTime
                     ' letztsuchpunkt keeps the index of the last broadcast in each period.
                     ' This relies on the records being in time order. A start exactly on a
                     ' boundary goes to the earlier period because the first matching ElseIf
                     ' wins.
-                    For lemperzel = 0 To temp1 - 1
-                        dateanpassung = sendunganfang(lemperzel)
-                        If dateanpassung >= datenz_sendungenjahzeiten(0) And dateanpassung <= datenz_sendungenjahzeiten(1) Then
-                            letztsuchpunkt(0) = lemperzel
-                        ElseIf dateanpassung >= datenz_sendungenjahzeiten(1) And dateanpassung <= datenz_sendungenjahzeiten(2) Then
-                            letztsuchpunkt(1) = lemperzel
-                        ElseIf dateanpassung >= datenz_sendungenjahzeiten(2) And dateanpassung <= datenz_sendungenjahzeiten(3) Then
-                            letztsuchpunkt(2) = lemperzel
-                        ElseIf dateanpassung > datenz_sendungenjahzeiten(3) Then
-                            letztsuchpunkt(3) = lemperzel
+                    For datensatz = 0 To gelesen - 1
+                        sendestart = sendunganfang(datensatz)
+                        If sendestart >= zeitgrenzen(0) And sendestart <= zeitgrenzen(1) Then
+                            letztsuchpunkt(0) = datensatz
+                        ElseIf sendestart >= zeitgrenzen(1) And sendestart <= zeitgrenzen(2) Then
+                            letztsuchpunkt(1) = datensatz
+                        ElseIf sendestart >= zeitgrenzen(2) And sendestart <= zeitgrenzen(3) Then
+                            letztsuchpunkt(2) = datensatz
+                        ElseIf sendestart > zeitgrenzen(3) Then
+                            letztsuchpunkt(3) = datensatz
                         End If
                     Next
-                    For lemperzel = 0 To 3
-                        If letztsuchpunkt(lemperzel) > 0 And lemperzel = 0 Then
-                            Dim datefile As New StreamWriter(splitpfad & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & lemperzel & "_(vom " & Format(datenz_sendungenjahzeiten(lemperzel), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(lemperzel)), "dd-MM-yyyy#hh-mm") & ").txt", False, Encoding.Default)
-                            For Sendungarraypunkt = 0 To letztsuchpunkt(lemperzel)
+                    For datensatz = 0 To 3
+                        If letztsuchpunkt(datensatz) > 0 And datensatz = 0 Then
+                            Dim datefile As New StreamWriter(splitpfad & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt", False, Encoding.Default)
+                            For Sendungarraypunkt = 0 To letztsuchpunkt(datensatz)
                                 ' Records are written back in the same eight-line layout with
                                 ' an empty separator, so a part file can be read again like
                                 ' the cleaned file.
-                                datefile.WriteLine(sendervornamenneu(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
-                                datefile.WriteLine("Titel: " & nebentitelarr(Sendungarraypunkt))
+                                datefile.WriteLine(sendernamenarr(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
+                                datefile.WriteLine("Titel: " & titelarr(Sendungarraypunkt))
                                 datefile.WriteLine("Episode: " & episodengenrearrneu(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr2(Sendungarraypunkt) & " Stunden")
                                 datefile.WriteLine(produktionarr(Sendungarraypunkt))
                                 datefile.WriteLine("Bild- und Tonformate: " & tonoptionenarr(Sendungarraypunkt))
-                                datefile.WriteLine("Darsteller: " & dessieler_arr(Sendungarraypunkt))
+                                datefile.WriteLine("Darsteller: " & darstellerarr(Sendungarraypunkt))
                                 datefile.WriteLine(beschreiben1arr(Sendungarraypunkt) & beschreiben2arr(Sendungarraypunkt) & beschreiben3arr(Sendungarraypunkt) & beschreiben4arr(Sendungarraypunkt))
                                 datefile.WriteLine("")
                             Next
                             datefile.Close()
-                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & lemperzel & "_(vom " & Format(datenz_sendungenjahzeiten(lemperzel), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(lemperzel)), "dd-MM-yyyy#hh-mm") & ").txt")
+                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
                             Me.Refresh()
                         End If
-                        If letztsuchpunkt(lemperzel) > 0 And lemperzel = 1 Then
-                            Dim datefile As New StreamWriter(splitpfad & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & lemperzel & "_(vom " & Format(datenz_sendungenjahzeiten(lemperzel), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(lemperzel)), "dd-MM-yyyy#hh-mm") & ").txt", False, Encoding.Default)
+                        If letztsuchpunkt(datensatz) > 0 And datensatz = 1 Then
+                            Dim datefile As New StreamWriter(splitpfad & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt", False, Encoding.Default)
                             ' Each later part starts right after the last broadcast of the
                             ' part before it.
-                            For Sendungarraypunkt = letztsuchpunkt(lemperzel - 1) + 1 To letztsuchpunkt(lemperzel)
-                                datefile.WriteLine(sendervornamenneu(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
-                                datefile.WriteLine("Titel: " & nebentitelarr(Sendungarraypunkt))
+                            For Sendungarraypunkt = letztsuchpunkt(datensatz - 1) + 1 To letztsuchpunkt(datensatz)
+                                datefile.WriteLine(sendernamenarr(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
+                                datefile.WriteLine("Titel: " & titelarr(Sendungarraypunkt))
                                 datefile.WriteLine("Episode: " & episodengenrearrneu(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr2(Sendungarraypunkt) & " Stunden")
                                 datefile.WriteLine(produktionarr(Sendungarraypunkt))
                                 datefile.WriteLine("Bild- und Tonformate: " & tonoptionenarr(Sendungarraypunkt))
-                                datefile.WriteLine("Darsteller: " & dessieler_arr(Sendungarraypunkt))
+                                datefile.WriteLine("Darsteller: " & darstellerarr(Sendungarraypunkt))
                                 datefile.WriteLine(beschreiben1arr(Sendungarraypunkt) & beschreiben2arr(Sendungarraypunkt) & beschreiben3arr(Sendungarraypunkt) & beschreiben4arr(Sendungarraypunkt))
                                 datefile.WriteLine("")
                             Next
                             datefile.Close()
-                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & lemperzel & "_(vom " & Format(datenz_sendungenjahzeiten(lemperzel), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(lemperzel)), "dd-MM-yyyy#hh-mm") & ").txt")
+                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
                         End If
-                        If letztsuchpunkt(lemperzel) > 0 And lemperzel = 2 Then
-                            Dim datefile As New StreamWriter(splitpfad & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & lemperzel & "_(vom " & Format(datenz_sendungenjahzeiten(lemperzel), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(lemperzel)), "dd-MM-yyyy#hh-mm") & ").txt", False, Encoding.Default)
-                            For Sendungarraypunkt = letztsuchpunkt(lemperzel - 1) + 1 To letztsuchpunkt(lemperzel)
-                                datefile.WriteLine(sendervornamenneu(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
-                                datefile.WriteLine("Titel: " & nebentitelarr(Sendungarraypunkt))
+                        If letztsuchpunkt(datensatz) > 0 And datensatz = 2 Then
+                            Dim datefile As New StreamWriter(splitpfad & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt", False, Encoding.Default)
+                            For Sendungarraypunkt = letztsuchpunkt(datensatz - 1) + 1 To letztsuchpunkt(datensatz)
+                                datefile.WriteLine(sendernamenarr(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
+                                datefile.WriteLine("Titel: " & titelarr(Sendungarraypunkt))
                                 datefile.WriteLine("Episode: " & episodengenrearrneu(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr2(Sendungarraypunkt) & " Stunden")
                                 datefile.WriteLine(produktionarr(Sendungarraypunkt))
                                 datefile.WriteLine("Bild- und Tonformate: " & tonoptionenarr(Sendungarraypunkt))
-                                datefile.WriteLine("Darsteller: " & dessieler_arr(Sendungarraypunkt))
+                                datefile.WriteLine("Darsteller: " & darstellerarr(Sendungarraypunkt))
                                 datefile.WriteLine(beschreiben1arr(Sendungarraypunkt) & beschreiben2arr(Sendungarraypunkt) & beschreiben3arr(Sendungarraypunkt) & beschreiben4arr(Sendungarraypunkt))
                                 datefile.WriteLine("")
                             Next
                             datefile.Close()
-                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & lemperzel & "_(vom " & Format(datenz_sendungenjahzeiten(lemperzel), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(lemperzel)), "dd-MM-yyyy#hh-mm") & ").txt")
+                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
                         End If
 
-                        If letztsuchpunkt(lemperzel) > 0 And lemperzel = 3 Then
-                            Dim datefile As New StreamWriter(splitpfad & "mguide_split_" & lemperzel & "_(vom " & Format(datenz_sendungenjahzeiten(lemperzel), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(lemperzel)), "dd-MM-yyyy#hh-mm") & ").txt", False, Encoding.Default)
-                            For Sendungarraypunkt = letztsuchpunkt(lemperzel - 1) + 1 To letztsuchpunkt(lemperzel)
-                                datefile.WriteLine(sendervornamenneu(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
-                                datefile.WriteLine("Titel: " & nebentitelarr(Sendungarraypunkt))
+                        If letztsuchpunkt(datensatz) > 0 And datensatz = 3 Then
+                            Dim datefile As New StreamWriter(splitpfad & "mguide_split_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt", False, Encoding.Default)
+                            For Sendungarraypunkt = letztsuchpunkt(datensatz - 1) + 1 To letztsuchpunkt(datensatz)
+                                datefile.WriteLine(sendernamenarr(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
+                                datefile.WriteLine("Titel: " & titelarr(Sendungarraypunkt))
                                 datefile.WriteLine("Episode: " & episodengenrearrneu(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr2(Sendungarraypunkt) & " Stunden")
                                 datefile.WriteLine(produktionarr(Sendungarraypunkt))
                                 datefile.WriteLine("Bild- und Tonformate: " & tonoptionenarr(Sendungarraypunkt))
-                                datefile.WriteLine("Darsteller: " & dessieler_arr(Sendungarraypunkt))
+                                datefile.WriteLine("Darsteller: " & darstellerarr(Sendungarraypunkt))
                                 datefile.WriteLine(beschreiben1arr(Sendungarraypunkt) & beschreiben2arr(Sendungarraypunkt) & beschreiben3arr(Sendungarraypunkt) & beschreiben4arr(Sendungarraypunkt))
                                 datefile.WriteLine("")
                             Next
                             datefile.Close()
-                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & lemperzel & "_(vom " & Format(datenz_sendungenjahzeiten(lemperzel), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(lemperzel)), "dd-MM-yyyy#hh-mm") & ").txt")
+                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
                         End If
 
                     Next
@@ -491,9 +490,9 @@ Partial Public Class MainForm
             End If
             'schreiben in die tabelle "pmg" der internen Datenbank -----------------------------------------------------------------------------
             If erkmguide_d_s = True And internmdb.Enabled = True And internmdb.Checked = True Then
-                Dim uebertragungszaehler, honk2 As Integer
+                Dim uebertragungszaehler, suchindex As Integer
                 uebertragungszaehler = 0
-                Dim akt_uberunter As Boolean = True
+                Dim uebernehmen As Boolean = True
                 Dim zeilenzahlwrite As Integer = 10000
                 Dim intmdbcon As New OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";")
                 Try
@@ -503,55 +502,55 @@ Partial Public Class MainForm
                     Dim intoutDBcmd As New OleDbCommand(" ", intmdbcon)
                     intmdbcon.Open()
                     clearcmd.ExecuteNonQuery()
-                    Dim mena As Integer
-                    For mena = 0 To sachanzneu - 1
+                    Dim sendung As Integer
+                    For sendung = 0 To sachanzneu - 1
                         'searchcriterias
                         If sparr.Length > 0 And sparr(0) <> "" Then
-                            For honk2 = 0 To sparr.Length - 1
-                                If sendervornamenneu(mena) = sparr(honk2) Then
+                            For suchindex = 0 To sparr.Length - 1
+                                If sendernamenarr(sendung) = sparr(suchindex) Then
                                     uebertragungszaehler += 1
-                                    akt_uberunter = False
+                                    uebernehmen = False
                                 End If
                             Next
                         End If
                         ' With chkNurNeue, broadcasts that have already started are not
                         ' written.
-                        If chkNurNeue.Checked = True And sendunganfang(mena) < Now And akt_uberunter = True Then
+                        If chkNurNeue.Checked = True And sendunganfang(sendung) < Now And uebernehmen = True Then
                             uebertragungszaehler += 1
-                            akt_uberunter = False
+                            uebernehmen = False
                         End If
 
                         Application.DoEvents()
                         'writing
-                        If akt_uberunter = True Then
+                        If uebernehmen = True Then
                             zeilenzahlwrite += 1
                             ' OLE DB parameters are positional with "?" placeholders. Their
                             ' order must match the column list, and their names, such as
                             ' "Laenge" for Länge, do not matter.
                             intoutDBcmd.CommandText = "INSERT INTO pmg(Titel,Sender,Start,Ende,Tonoptionen,Beschreibung1,Beschreibung2,Beschreibung3,Beschreibung4,Episode,Genre,Darsteller,Produktion,Länge) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                             intoutDBcmd.Parameters.Clear()
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Titel", nebentitelarr(mena).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Sender", sendervornamenneu(mena).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Titel", titelarr(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Sender", sendernamenarr(sendung).Replace("'", "")))
                             ' Start and end are stored as culture-formatted text.
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Start", sendunganfang(mena).ToString))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Ende", sendungendeV(mena).ToString))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Tonoptionen", tonoptionenarr(mena).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung1", beschreiben1arr(mena).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung2", beschreiben2arr(mena).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung3", beschreiben3arr(mena).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung4", beschreiben4arr(mena).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Episode", episodengenrearrneu(mena).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Genre", genrearr(mena).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Darsteller", dessieler_arr(mena).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Produktion", produktionarr(mena).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Laenge", laengearr2(mena) & ""))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Start", sendunganfang(sendung).ToString))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Ende", sendungendeV(sendung).ToString))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Tonoptionen", tonoptionenarr(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung1", beschreiben1arr(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung2", beschreiben2arr(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung3", beschreiben3arr(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung4", beschreiben4arr(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Episode", episodengenrearrneu(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Genre", genrearr(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Darsteller", darstellerarr(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Produktion", produktionarr(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Laenge", laengearr2(sendung) & ""))
                             intoutDBcmd.ExecuteNonQuery()
                         End If
                         ' Reset for every record, so one skipped broadcast does not block the
                         ' next.
-                        akt_uberunter = True
+                        uebernehmen = True
 
-                        progressBar1.Value = mena
+                        progressBar1.Value = sendung
                         progressBar1.Update()
                     Next
                     intmdbcon.Close()
