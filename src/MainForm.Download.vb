@@ -10,17 +10,12 @@ Imports Microsoft.VisualBasic.DateAndTime
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    '-Initialisation
-#Region "Init"
-    '-DarMod Pfade definieren
-
-#End Region
     ''' <summary>
     ''' Rebuilds both guide file names from the templates, refreshes the dependent paths and control
     ''' states, and runs the one-time udrec.exe version check.
     ''' </summary>
     Private Sub updatemovieguide(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim eingabedateianmeldung As New Process
+        Dim udrecprozess As New Process
         Dim temp As Integer = 0
 
         If mgstandardradio.Checked = True Then
@@ -80,7 +75,7 @@ Partial Public Class MainForm
             ' The label text is the marker for whether this check has run. Any result replaces
             ' "nicht geprüft", so the check runs at most once however often this handler fires.
             If udrecaktver.Text = "nicht geprüft" And udrecv.Enabled = True And projectx = False Then
-                With eingabedateianmeldung
+                With udrecprozess
                     .StartInfo.FileName = udrecpfad
                     .StartInfo.Arguments = "-help"
                     .StartInfo.CreateNoWindow = True
@@ -91,7 +86,7 @@ Partial Public Class MainForm
 
                     ' Waits at most 1000 ms. A process still running after that is killed and the
                     ' label shows the failure.
-                    If eingabedateianmeldung.WaitForExit(1000) = True Then
+                    If udrecprozess.WaitForExit(1000) = True Then
                         ' Reads two lines and keeps only the second, so the version must be on the
                         ' second line of the "-help" output.
                         For temp = 0 To 1
@@ -102,7 +97,7 @@ Partial Public Class MainForm
                         ' Strings.Left throws, which the Catch below reports.
                         udrecaktver.Text = Strings.Left(udrecaktver.Text, InStr(udrecaktver.Text, "by") - 2)
                     Else
-                        eingabedateianmeldung.Kill()
+                        udrecprozess.Kill()
                         udrecaktver.Text = "Fehler bei Prüfung"
                         Statusakt("Fehler bei Versionsprüfung udrec.exe: udrec.exe mußte vom MovieGuider beendet werden!")
                     End If
@@ -277,7 +272,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub entpacken()
         Dim s As New ZipInputStream(File.OpenRead(config))
-        Dim radioReverse As String = ".unzipped"
+        Dim endung As String = ".unzipped"
         Dim dateiname As String
         ' The downloaded file is used only if it exists and both the online and download options
         ' are set. Otherwise the configured input file is used.
@@ -339,7 +334,7 @@ Partial Public Class MainForm
             ' raw file is used, and the run still counts as a success.
             If InStr(1, ex.Message, "Wrong Local header") > 0 Then
                 Statusakt("Datei nicht gepackt!")
-                radioReverse = ""
+                endung = ""
                 erfolg = True
             Else
                 MessageBox.Show("Fehler: " & vbCrLf & ex.Message, "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -349,9 +344,9 @@ Partial Public Class MainForm
         ' Runs on every path past the Try, including failures. The suffix stays ".unzipped" unless
         ' the not-packed case cleared it.
         If downloadausgabecheck.Checked = True Then
-            eingabedatei.Text = lokalpfad.Text & radioReverse
+            eingabedatei.Text = lokalpfad.Text & endung
         Else
-            eingabedatei.Text = eingabedatei.Text & radioReverse
+            eingabedatei.Text = eingabedatei.Text & endung
         End If
         Refresh()
     End Sub

@@ -117,7 +117,7 @@ Partial Public Class MainForm
 		sw = new StreamWriter(mydir & "MovieGuider.log", True)
 		Dim kommando as String = Command()
 		' An empty richTextBox1 in auto mode is taken as a sign of invalid profiles.
-		if richTextBox1.Text.ToString = "" And autostart = true
+		if richTextBox1.Text = "" And autostart = true
 			Statusakt("Vermutlich ungültige Profile gesetzt!!")
 		End If
 		Dim logtext as string = vbCRLF & "Log vom " & Now() & vbCRLF & "---------------------------" & vbCRLF
@@ -131,13 +131,13 @@ Partial Public Class MainForm
 		' Comparing a String with Nothing is the same as comparing it with "", so an empty
 		' status log is skipped too.
 		If strStatusLog <> Nothing Then
-			Dim a() As String
+			Dim zeilen() As String
 			Dim x As Integer
 			' Only text ended by a CR is written. Whatever follows the last CR is left out,
 			' and LFs are stripped, so "a\r\nb\r\n" gives the lines a and b.
-			a = strStatusLog.Split(vbCr)
-			For x = 0 To a.GetUpperBound(0) - 1
-				logtext = logtext & ((a(x).Replace(vbLf,"")) & vbCRLF)
+			zeilen = strStatusLog.Split(vbCr)
+			For x = 0 To zeilen.GetUpperBound(0) - 1
+				logtext = logtext & ((zeilen(x).Replace(vbLf,"")) & vbCRLF)
 			Next
 		End If
 		
@@ -149,10 +149,9 @@ Partial Public Class MainForm
 	End Sub
 	
 	Private Sub projectxstarten()
-		Dim kommando as String = Command()
 		Dim args(10) as String
 		Dim argument as String = "-jar " & Chr(34) & pxpfad.Text & Chr(34)
-		Dim prozess As New Process(), _
+		Dim startprozess As New Process(), _
 		startinfo As New ProcessStartInfo("java", argument)
 		Try
 			Console.WriteLine(vbCrLf)
@@ -239,23 +238,23 @@ Partial Public Class MainForm
 						Statusakt("Benutze 'normale' X.ini...")
 					End If
 				End If
-				Dim s1() as string
+				Dim dateien() as string
 				Dim q as integer
 				Dim filename as string = GetpxArgs(4)
 				Dim aufnamefilename as string = GetpxArgs(4)
 				
 				' Looks the recording up in its own folder without regard to case, to get the
 				' name as stored on disk. With no match, both keep the name as passed.
-				s1 = System.IO.Directory.GetFiles(System.IO.Path.GetDirectoryName(GetpxArgs(4)), "*.*")
-				For q = 0 To s1.Length - 1
-					If GetpxArgs(4).ToString.ToLower = s1(q).ToString.ToLower Then
-						filename = s1(q)
-						aufnamefilename = s1(q)
+				dateien = System.IO.Directory.GetFiles(System.IO.Path.GetDirectoryName(GetpxArgs(4)), "*.*")
+				For q = 0 To dateien.Length - 1
+					If GetpxArgs(4).ToLower = dateien(q).ToLower Then
+						filename = dateien(q)
+						aufnamefilename = dateien(q)
 						Exit For
 					End If
 				Next
 				If epg2xmlbutton.Enabled = True Then
-					erstellexml(System.IO.Path.GetDirectoryName(filename).ToString,System.IO.Path.ChangeExtension(filename,".xml").ToString,"",aufnamefilename)
+					erstellexml(System.IO.Path.GetDirectoryName(filename),System.IO.Path.ChangeExtension(filename,".xml"),"",aufnamefilename)
 				End If
 				' Every slot adds a space, empty or not. With slots 1 to 4 holding -ini,
 				' "x.ini", -log and "a.ts" (quotes included), the result is -jar "p.jar"  -ini
@@ -298,8 +297,8 @@ Partial Public Class MainForm
 								' pipe cannot stall genpsi. ReadToEnd returns only when genpsi
 								' closes the stream, so the 30-second limit applies only after
 								' that.
-								Dim mympgsr As System.IO.StreamReader = genps.StandardError
-								Dim Output As String = mympgsr.ReadToEnd()
+								Dim fehlerausgabe As System.IO.StreamReader = genps.StandardError
+								Dim Output As String = fehlerausgabe.ReadToEnd()
 								Console.Write(Output)
 								genps.WaitForExit(30000)
 								Statusakt("genpsi Ausgabe:")
@@ -328,19 +327,19 @@ Partial Public Class MainForm
 						If pxausgabecheck.Checked = True Then
 							startinfo.UseShellExecute = False
 							startinfo.RedirectStandardOutput = True
-							prozess.StartInfo = startinfo
-							prozess.Start()
+							startprozess.StartInfo = startinfo
+							startprozess.Start()
 							Console.WriteLine("MovieGuider: Warte auf Ausgabe von ProjectX....")
 							Dim myStreamReader As System.IO.StreamReader = _
-							prozess.StandardOutput
+							startprozess.StandardOutput
 							Console.Write(myStreamReader.ReadToEnd())
 							' Wait until it is finished.
-							prozess.WaitForExit()
+							startprozess.WaitForExit()
 							Console.WriteLine("")
 							Console.WriteLine("MovieGuider: ProjectX beendet!")
 						Else
-							prozess.StartInfo = startinfo
-							prozess.Start()
+							startprozess.StartInfo = startinfo
+							startprozess.Start()
 							
 							Console.WriteLine("MovieGuider: MovieGuider beendet!")
 						End If
@@ -349,21 +348,21 @@ Partial Public Class MainForm
 						' slot that is empty once its quotes are removed clears its
 						' placeholder. "%1 -o out" with slot 4 set to "a.ts" in quotes becomes
 						' "a.ts" -o out.
-						Dim logtext2 as string = tbAlternativeArgs.Text
+						Dim alternativargumente as string = tbAlternativeArgs.Text
 						For i = 1 To 4
 							If args(i + 3).Replace(Chr(34), "") <> "" Then
-								logtext2 = logtext2.Replace("%" & i,args(i + 3))
+								alternativargumente = alternativargumente.Replace("%" & i,args(i + 3))
 							Else
-								logtext2 = logtext2.Replace("%" & i,"")
+								alternativargumente = alternativargumente.Replace("%" & i,"")
 							End If
 						Next
 						startinfo.FileName = tbPfadalternativ.Text
-						startinfo.Arguments = logtext2
-						Console.WriteLine("MovieGuider: starte '" & System.IO.Path.GetFileName(tbPfadalternativ.Text) & " " & logtext2 & "'")
+						startinfo.Arguments = alternativargumente
+						Console.WriteLine("MovieGuider: starte '" & System.IO.Path.GetFileName(tbPfadalternativ.Text) & " " & alternativargumente & "'")
 						
-						Statusakt("starte '" & System.IO.Path.GetFileName(tbPfadalternativ.Text) & " " & logtext2 & "'")
-						prozess.StartInfo = startinfo
-						prozess.Start()
+						Statusakt("starte '" & System.IO.Path.GetFileName(tbPfadalternativ.Text) & " " & alternativargumente & "'")
+						startprozess.StartInfo = startinfo
+						startprozess.Start()
 						Console.WriteLine("MovieGuider: MovieGuider beendet!")
 					Else
 						If startpxcheck.Checked = true Then
@@ -388,8 +387,6 @@ Partial Public Class MainForm
 	
 	Private Sub MainFormLoad(sender As Object, e As EventArgs)
 		Dim profile(0) As String
-		Dim sep As String = ";"
-		Dim aktstartstring As String = Command()
 		Dim dbox As Boolean
 		
 		
@@ -411,9 +408,9 @@ Partial Public Class MainForm
 					projectx = false
 					dbox = true
 					If GetCommandLineArgs.Length > 1 And GetCommandLineArgs(0) <> Nothing Then
-						returnstring = Me.inetReadFile("http://" & BoxIP.Text & GetCommandLineArgs.GetValue(1).ToString,5000)
-						Console.WriteLine("MovieGuider: " & "http://" & BoxIP.Text & GetCommandLineArgs.GetValue(1).ToString & " = " & returnstring)
-						Statusakt("http://" & BoxIP.Text & GetCommandLineArgs.GetValue(1).ToString & " = " & returnstring)
+						returnstring = Me.inetReadFile("http://" & BoxIP.Text & GetCommandLineArgs(1),5000)
+						Console.WriteLine("MovieGuider: " & "http://" & BoxIP.Text & GetCommandLineArgs(1) & " = " & returnstring)
+						Statusakt("http://" & BoxIP.Text & GetCommandLineArgs(1) & " = " & returnstring)
 					Else
 						Console.WriteLine("MovieGuider: Nichts zu senden ;)")
 						Statusakt("Nichts zu senden!")
@@ -431,7 +428,7 @@ Partial Public Class MainForm
 						
 						' "/p1;3" yields {"1","3"} and replaces the one-slot default, so the
 						' array then has one slot per entry.
-						profile = Replace(GetCommandLineArgs(i), "/p", "").Split(sep.ToCharArray)
+						profile = Replace(GetCommandLineArgs(i), "/p", "").Split(";"c)
 						If profile(0) = "" Then
 							profile(0) = "1"
 						End If
@@ -450,10 +447,8 @@ Partial Public Class MainForm
 						' Entries whose number is above the last list index are skipped.
 						If Not (Val(profile(i)) > comboBox1.Items.Count - 1) Then
 							comboBox1.SelectedIndex = CInt(Val(profile(i)))
-							' Here prozess is the start button field; in projectxstarten a
-							' local Process of the same name hides it. Me.Show comes first
-							' because PerformClick raises Click only on a button that can be
-							' selected.
+							' Me.Show comes first because PerformClick raises Click only on a
+							' button that can be selected.
 							If autostart = true And prozess.Enabled = true Then
 								me.Show	
 								prozess.PerformClick							
