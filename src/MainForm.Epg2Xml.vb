@@ -14,7 +14,6 @@ Partial Public Class MainForm
     'erstellt die Filmxml-Datei für Neutrino
     Private Sub erstellexml(ByVal pfad$, ByVal dateiname$, ByVal epgtxt$, ByVal videoname$)
         Try
-            Dim tempvideoname As String = videoname
             If videoname = "" Then videoname = dateiname
             ' Without an explicit EPG file, epg.txt in the recording folder is used.
             If epgtxt = "" Then epgtxt = pfad & "\epg.txt"
@@ -54,7 +53,7 @@ Partial Public Class MainForm
             For b = 0 To 3
                 audioid(b) = ""
             Next
-            Dim epgtitel$, epgbeschreibung1$, epgbeschreibung2$, epgbeschreibung0$
+            Dim epgtitel$, epgbeschreibung1$, epgbeschreibung2$, epgbeschreibung3$
             b = 0
             ' Only the first four lines are used: title, info1, info2, and a fourth line that is
             ' appended to info2.
@@ -67,7 +66,7 @@ Partial Public Class MainForm
                     Case 2
                         epgbeschreibung2 = epgstreamReader.ReadLine
                     Case 3
-                        epgbeschreibung0 = epgstreamReader.ReadLine
+                        epgbeschreibung3 = epgstreamReader.ReadLine
                 End Select
                 b = b + 1
             Loop
@@ -84,9 +83,9 @@ Partial Public Class MainForm
             If epgbeschreibung1 = "" Then epgbeschreibung1 = "Keine Information vorhanden"
             If epgbeschreibung2 = "" Then epgbeschreibung2 = "Keine Information vorhanden"
             ' The fourth line is appended only after info2 has had its default filled in.
-            If epgbeschreibung0 <> "" Then epgbeschreibung2 = epgbeschreibung2 & " " & epgbeschreibung0
+            If epgbeschreibung3 <> "" Then epgbeschreibung2 = epgbeschreibung2 & " " & epgbeschreibung3
 
-            Dim apid$, audiospuren$
+            Dim vpid$, audiospuren$
             If kurz = False Then
                 Using logfile As New StreamReader(pfad & "\log.txt", Encoding.Default)
                 b = 0
@@ -122,7 +121,7 @@ Partial Public Class MainForm
                     If InStr(strline, "VPid:") Then
                         ' Each value is the text after the last colon, left-trimmed. For example,
                         ' "VPid: 1ff" gives "1ff".
-                        apid = LTrim(Microsoft.VisualBasic.Right(strline, strline.Length - strline.LastIndexOf(":") - 1))
+                        vpid = LTrim(Microsoft.VisualBasic.Right(strline, strline.Length - strline.LastIndexOf(":") - 1))
                         b = b + 1
                     End If
                     If InStr(strline, "APid 1:") Then
@@ -182,7 +181,7 @@ Partial Public Class MainForm
                 writer.WriteElementString("mode", "1")
                 If kurz = False Then
                     writer.WriteElementString("channelname", sendername)
-                    writer.WriteElementString("videopid", apid)
+                    writer.WriteElementString("videopid", vpid)
 
                     writer.WriteStartElement("audiopids")
                     writer.WriteAttributeString("selected", audiospuren)
@@ -281,7 +280,7 @@ Partial Public Class MainForm
                         ' The channel name is upper-cased before the search, so entries in the ini
                         ' list only match if they are written in upper case.
                         If InStr(sendername.ToUpper, getrennt(n)) Then
-                            If epgbeschreibung0 <> "" Then
+                            If epgbeschreibung3 <> "" Then
                                 If InStr(sendername.ToUpper, "SERIE") Then
                                     ole_serie = epgbeschreibung1
                                 Else
@@ -294,7 +293,7 @@ Partial Public Class MainForm
                                 ' The fourth EPG line is split at "Min. Von". The part after it
                                 ' gives names and an optional episode title after ", mit". The
                                 ' part before it gives country and year.
-                                Dim getrennt2 = epgbeschreibung0.Replace("Min. Von", "|").Split("|")
+                                Dim getrennt2 = epgbeschreibung3.Replace("Min. Von", "|").Split("|")
                                 ' Without "Min. Von" nothing more is parsed. Country, year and
                                 ' names keep their defaults.
                                 If getrennt2.Length <= 1 Then Exit For
@@ -327,8 +326,8 @@ Partial Public Class MainForm
                     Next
                     ' OLE DB binds the ? placeholders by position, not by name. The parameters
                     ' below must be added in exactly the order of this column list.
-                    Dim insetrcmd As String = "INSERT INTO Filme (Titel,Serientitel,Beschreibung1,Beschreibung2,Laenge,Speicherort,Aufnahmezeit, Datenrate,Audio1,Audio2,Audio3,FSK,Staffel,Folge,Jahr,Land,Genre,Regie,Darsteller,Folgentitel,Kanal) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
-                    ole_cmd = New OleDbCommand(insetrcmd, dbc)
+                    Dim insertcmd As String = "INSERT INTO Filme (Titel,Serientitel,Beschreibung1,Beschreibung2,Laenge,Speicherort,Aufnahmezeit, Datenrate,Audio1,Audio2,Audio3,FSK,Staffel,Folge,Jahr,Land,Genre,Regie,Darsteller,Folgentitel,Kanal) VALUES (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
+                    ole_cmd = New OleDbCommand(insertcmd, dbc)
                     ole_cmd.Parameters.AddWithValue("@Titel", epgtitel.Replace("'", "").Trim(" "))   'titel
                     ole_cmd.Parameters.AddWithValue("@Serientitel", epgtitel.Replace("'", "").Trim(" "))     'serientitel
                     ole_cmd.Parameters.AddWithValue("@Beschreibung1", epgbeschreibung1.Replace("'", "").Trim(" ")) 'Beschreibung1
@@ -336,7 +335,7 @@ Partial Public Class MainForm
                     ole_cmd.Parameters.AddWithValue("@Laenge", min)     'laenge
                     ' When an EPG text file was chosen, videoname was empty and took the XML path
                     ' instead.
-                    ole_cmd.Parameters.AddWithValue("@Speicherort", Path.GetFullPath(videoname).ToString)   'speicherort
+                    ole_cmd.Parameters.AddWithValue("@Speicherort", Path.GetFullPath(videoname))   'speicherort
                     ' The parameter is typed as Date so that the recording time is not bound as
                     ' text.
                     ole_cmd.Parameters.Add("@Aufnahmezeit", OleDbType.Date).Value = aufnahmedatum    'Aufnahmezeit
@@ -378,9 +377,9 @@ Partial Public Class MainForm
 
     Private Sub udrecversiononline()
         Try
-            Dim udrecaktueineversion As String = inetReadFile(udrecversionurl, 5000)
-            udreconver.Text = udrecaktueineversion
-            Statusakt("aktuelle udrec.exe Version: " & udrecaktueineversion)
+            Dim udrecaktuelleversion As String = inetReadFile(udrecversionurl, 5000)
+            udreconver.Text = udrecaktuelleversion
+            Statusakt("aktuelle udrec.exe Version: " & udrecaktuelleversion)
             ' The popup appears only when the check is ticked and the program was not autostarted.
             If udrecversionpopup.Checked = True And autostart = False Then
                 ' This compares strings, not numbers. "rc" in the installed version becomes " rc"
@@ -412,10 +411,10 @@ Partial Public Class MainForm
             ' with epg.txt taken from its folder. Either way the XML goes next to the chosen file.
             If Path.GetExtension(videoname) = ".txt" Then
                 epg2xmlbutclicked = True
-                erstellexml(Path.GetDirectoryName(videoname).ToString, Path.ChangeExtension(videoname, ".xml").ToString, videoname, "")
+                erstellexml(Path.GetDirectoryName(videoname), Path.ChangeExtension(videoname, ".xml"), videoname, "")
             Else
                 epg2xmlbutclicked = True
-                erstellexml(Path.GetDirectoryName(videoname).ToString, Path.ChangeExtension(videoname, ".xml").ToString, "", videoname)
+                erstellexml(Path.GetDirectoryName(videoname), Path.ChangeExtension(videoname, ".xml"), "", videoname)
             End If
         End If
     End Sub
