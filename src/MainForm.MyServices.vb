@@ -193,7 +193,7 @@ Partial Public Class MainForm
 		Dim senderform3 As Form3 = new Form3
 		Dim timeout As Int32
 		Dim str As String
-		Dim myorgenum As Object
+		Dim eintrag As Object
 		
 		If inloop Then
 			timeout = 4000
@@ -223,27 +223,27 @@ Partial Public Class MainForm
 					str = str & "<zapit>" & ";" & vbCrLf
 				End If
 				If zapiton = True And senderliste(i).StartsWith("<zapit>") = False Then
-					zapitname = senderliste(i).ToString.Trim
+					zapitname = senderliste(i).Trim
 					str = str & "  " & zapitname & ";" & vbCrLf
 					zapiton = False
 				End If
 				'Ende Anpassung Zapit
 				If InStr(senderliste(i), "<transponder id=")  <> 0 Then 
 					ch = ch + 1
-					lesesender(ch) = senderliste(i).ToString.Trim
+					lesesender(ch) = senderliste(i).Trim
 				End If
 			Next
 			
 			' Füllen der myservices.xml mit gefundenen Subkanälen innerhalb der <transponder id ="..">-Blöcke
 			For i = 0 To lesesender.Length - 1 Step 1
 				' aufteilen der Checkbox-Zeilen in: Namenanteil und IDs
-				For Each myorgenum in(myservicescheck.CheckedItems)
+				For Each eintrag in(myservicescheck.CheckedItems)
 					' The first space-separated token packs the IDs from the right: the last 4
 					' characters are the service ID, the 4 before them the original network ID,
 					' and the rest the transport ID, left-padded with zeros to 4 characters. For
 					' example, "1100001000a" gives sid "000a", onid "0001" and id "0110". A token
 					' shorter than 8 characters makes Remove throw, which ends in the Catch.
-					Dim teilelesender() As String = myorgenum.ToString.Split(" "c)
+					Dim teilelesender() As String = eintrag.ToString.Split(" "c)
 					Dim sid As String = Strings.Right(teilelesender(0), 4)
 					teilelesender(0)= teilelesender(0).Remove(Len(teilelesender(0)) - 4, 4)
 					Dim onid As String = Strings.Right(teilelesender(0), 4)
@@ -252,7 +252,7 @@ Partial Public Class MainForm
 					Do Until Len(id) >= 4
 						id = "0" & id
 					Loop
-					Dim teilelesendername() As String = myorgenum.ToString.Split(";"c)
+					Dim teilelesendername() As String = eintrag.ToString.Split(";"c)
 					
 					' The five rename pairs are applied in order, so later pairs see the output of
 					' earlier ones. Values missing from the ini fall back to the text boxes of a
@@ -297,10 +297,10 @@ Partial Public Class MainForm
 			' Each line is written with a bare LF ending.
 			objStreamWriter = New StreamWriter(pfad)
 			objStreamWriter.NewLine = vbLf
-			Dim robject() As String = str.split (";"c)
-			For i = 0 To robject.Length - 1 Step 1
-				robject(i) = robject(i).Replace(vbcrlf, "") 
-				objStreamWriter.WriteLine(robject(i))
+			Dim zeilen() As String = str.split (";"c)
+			For i = 0 To zeilen.Length - 1 Step 1
+				zeilen(i) = zeilen(i).Replace(vbcrlf, "") 
+				objStreamWriter.WriteLine(zeilen(i))
 			Next
 			objStreamWriter.Close()
 			tabControl1.SelectedTab = tabPage1
@@ -329,9 +329,9 @@ Partial Public Class MainForm
 		
 		Dim anzahlliste As Int32 = 0
 		Dim i As Int32 = 0
-		Dim ue As Object
+		Dim eintrag As Object
 		
-		For Each ue In Me.myservicescheck.Items
+		For Each eintrag In Me.myservicescheck.Items
 			anzahlliste = anzahlliste + 1
 		Next
 		
@@ -351,9 +351,9 @@ Partial Public Class MainForm
 		
 		Dim anzahlliste As Int32 = 0
 		Dim i As Int32 = 0
-		Dim ue As Object
+		Dim eintrag As Object
 		
-		For Each ue In Me.myservicescheck.Items
+		For Each eintrag In Me.myservicescheck.Items
 			anzahlliste = anzahlliste + 1
 		Next
 		
@@ -370,8 +370,8 @@ Partial Public Class MainForm
 		Dim meldung As system.Windows.Forms.DialogResult
 		Dim anfangszeit As DateTime = Now
 		Dim endzeit As DateTime
-		Dim myenum As Object
-		Dim myenumcheck As Object
+		Dim kanal As Object
+		Dim unterkanal As Object
 		
 		Try
 		' Prüfung auf Starten oder Stoppen des Durchlaufes
@@ -394,18 +394,18 @@ Partial Public Class MainForm
 					dboxsenderholen.PerformClick
 					dboxloop = inloop
 					' Prüfung auf Anzahl der geladenen Sender
-					For Each myenum In (dboxsender.Items)
+					For Each kanal In (dboxsender.Items)
 						anzahl = anzahl + 1
 					Next
 					' Durchlauf der Senderliste und Voreinstellung Senderauswahl für Funktion Suche Unterkanäle und Suche Unterkanäle
-					For Each myenum In (dboxsender.Items)
+					For Each kanal In (dboxsender.Items)
 						'Prima System-Events
 						System.Windows.Forms.Application.DoEvents
 						If Not inloop Then
 							statusBarPanel1.Text = "Abgebrochen"
 							Exit For
 						End If
-						dboxsender.SelectedItem = myenum
+						dboxsender.SelectedItem = kanal
 						ii = ii + 1
 						statusBarPanel1.Text = "Noch " & (anzahl - ii) & " von " & anzahl & " Sendern     - Bitte warten -"
 						' Waits about 1 s per channel in 100 ms steps, pumping events so the UI
@@ -437,7 +437,7 @@ Partial Public Class MainForm
 						dboxloop = inloop
 						endzeit = Now
 						ii = 0
-						For Each myenumcheck In (myservicescheck.Items)
+						For Each unterkanal In (myservicescheck.Items)
 							ii = ii + 1
 						Next
 						' Whole seconds between the click and the end of file creation.
