@@ -23,7 +23,7 @@ Partial Public Class MainForm
 	   		dbapid3.Text = ppids(5)
 	   		toolTip1.SetToolTip(dbapid3, "aus Datenbank")
 
-	 Catch se As Exception
+	 Catch ex As Exception
 	  ' Any error here only clears the status text.
 	  statusBarPanel1.Text = ""
 	 End Try
@@ -33,12 +33,8 @@ Partial Public Class MainForm
 	 
 	Private Sub DblesenClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-	 Dim feldnr As Integer = 0
-	 Dim loesch As Boolean = True
-	 Dim maxzeit As Integer = 10000
 	 	 Dim da As New OleDb.OleDbDataAdapter
 	 Dim ds As New DataSet
-	 Dim mytable As New DataTable
 	 Dim thedbcon As New OleDb.OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";") 'Connection-Object erzeugen
 	
 	 Try
@@ -67,11 +63,11 @@ Partial Public Class MainForm
 				 dataGrid1.RowHeaderWidth = 19
 				 thedbcon.Close()
 				 statusBarPanel1.Text = "Fertig"
-	 Catch sleseb As Exception
+	 Catch ex As Exception
 	  ' A failed read does not count as read.
 	  dataGrid1.Enabled = False
 	  thedbcon.Close()
-	  Statusakt("Fehler bei PID-DB: " & sleseb.Message)
+	  Statusakt("Fehler bei PID-DB: " & ex.Message)
 	 End Try
 	 	
 	End Sub
@@ -91,7 +87,7 @@ Partial Public Class MainForm
 	 
 	Dim lpidswerte() As String
 	Dim sverbzeit As Integer = 2000
-	 Dim bennicht As Boolean = False
+	 Dim gefunden As Boolean = False
 	 Try
 	  lpids = inetReadFile("http://" & BoxIP.Text & "/control/zapto?" & dbkanalid.Text, sverbzeit)
 
@@ -171,12 +167,12 @@ Partial Public Class MainForm
 	    ' removed from it to leave the name.
 	    If lpidswerte(idn).StartsWith(dbkanalid.Text & " ") Then
 	     dbkanalname.Text = lpidswerte(idn).Replace(dbkanalid.Text & " ", "")
-	     bennicht = True
+	     gefunden = True
 	     Exit For
 	    End IF
 	   Next
 	   ' If the channel is not in the list, all PIDs are reset to 0 with empty tooltips.
-	   If Not bennicht Then
+	   If Not gefunden Then
 	    dbkanalname.Text = "Nicht gefunden!"
 	    dbvpid.Text = "0"
 	    dbapid1.Text = "0"
@@ -190,13 +186,13 @@ Partial Public Class MainForm
 
 	  End If
 
-	 Catch sdbt As Exception
+	 Catch ex As Exception
 	 ' A timeout is recognised only by the German wording of the error message.
-	 If InStr(sdbt.Message,"Das Zeitlimit") <>0 Then
+	 If InStr(ex.Message,"Das Zeitlimit") <>0 Then
 	   statusBarPanel1.Text = "Fehler: Box nicht verfügbar oder IP prüfen"
 	  Else
 	   statusBarPanel1.Text = "Fehler bei Boxverbindung"
-	   	Statusakt("Fehler bei Boxverbindung: " & vbcrlf & sdbt.Message & vbCrLf & "Bitte im Forum melden!")	  
+	   	Statusakt("Fehler bei Boxverbindung: " & vbcrlf & ex.Message & vbCrLf & "Bitte im Forum melden!")	  
 	  End If
 	 End Try
 
@@ -222,8 +218,8 @@ Partial Public Class MainForm
 	 Dim anzahl As Integer = 0
 	Try
 	  anzahl = getrows()
-	 Catch dbkle As Exception
-	 		 Statusakt("Fehler beim prüfen der Datengridlänge: " & dbkle.Message)
+	 Catch ex As Exception
+	 		 Statusakt("Fehler beim prüfen der Datengridlänge: " & ex.Message)
 	 		 Exit Sub
 	end try	 
 	 Dim x As Integer = 0
@@ -235,9 +231,7 @@ Partial Public Class MainForm
 	 Dim apids1(anzahl) As String
 	 Dim apids2(anzahl) As String
 	 Dim apids3(anzahl) As String
-	 Dim rwwahl As Integer = 0
-	 Dim ptlaeschen As Boolean = True
-	 Dim formg As New Form2
+	 Dim wartehinweis As New Form2
 	 Dim thedbcon2 As New OleDb.OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";") 'Connection-Object erzeugen
 	Try
 	  If Not dataGrid1.Enabled Then 
@@ -248,7 +242,7 @@ Partial Public Class MainForm
 	  		statusBarPanel1.Text = "Ohne Daten keine gute Idee..."
 	   		Exit Sub
 	  	End If
-	  formg.Show()
+	  wartehinweis.Show()
 	  ' The tab stays disabled during the rewrite and is re-enabled on both the success and the
 	  ' error path.
 	  tabspezial.Enabled = False
@@ -273,7 +267,7 @@ Partial Public Class MainForm
 	     apids2(x) = zeilenwert(4)
 	     apids3(x) = zeilenwert(5)
 	    End If
-	    formg.Refresh()
+	    wartehinweis.Refresh()
 	   Next
 	   statusBarPanel1.Text = "Schreibe in Datenbank..."
 
@@ -291,7 +285,7 @@ Partial Public Class MainForm
 		   		 thedbcmdi.Transaction = transaktion
 		   		 thedbcmdd.ExecuteNonQuery() 
 		   	   For y = 0 To anzahl -1
-		   		formg.Refresh()
+		   		wartehinweis.Refresh()
 		   		statusBarPanel1.Text = "Datensatz " & y & " von " & anzahl -1
 		   		 PidsInsertVorbereiten(thedbcmdi, kanalids(y), kanalnames(y), vpids(y), apids1(y), apids2(y), apids3(y)) 'Sql-Kommando
                  thedbcmdi.ExecuteNonQuery() 'Kommando ausfuehren
@@ -299,16 +293,16 @@ Partial Public Class MainForm
 	   		 transaktion.Commit()
 	   		 thedbcon2.Close() 'verbindung schliessen
 
-	  formg.Close()
+	  wartehinweis.Close()
 	  tabspezial.Enabled = True
 	  ' Rereading makes the grid show what was actually written.
 	  dblesen.PerformClick()
 	  
-	 Catch mainupp As Exception
+	 Catch ex As Exception
 	  thedbcon2.Close()
-	  formg.Close()
+	  wartehinweis.Close()
 	  statusBarPanel1.Text = "Fehler!"
-	 		 Statusakt("Fehler beim Datenbankupdate(Pids): " & mainupp.Message )
+	 		 Statusakt("Fehler beim Datenbankupdate(Pids): " & ex.Message )
 	  	tabspezial.Enabled = True
 	 End Try
 	 
@@ -336,12 +330,12 @@ Partial Public Class MainForm
 	   dbdboxtest.PerformClick()
 	  End If
 	  statusBarPanel1.Text = "Fertig"
-	 Catch dbkal As Exception
-	  If InStr(dbkal.Message,"Das Zeitlimit") <>0 Then
+	 Catch ex As Exception
+	  If InStr(ex.Message,"Das Zeitlimit") <>0 Then
 	   statusBarPanel1.Text = "Fehler: Box nicht verfügbar oder IP prüfen"
 	  Else
 	   statusBarPanel1.Text = "Fehler!"
-	   Statusakt("Fehler beim aufrufen der Kanalliste: " & dbkal.Message)
+	   Statusakt("Fehler beim aufrufen der Kanalliste: " & ex.Message)
 	  End If
 	 End Try
 	End Sub
@@ -374,14 +368,14 @@ Partial Public Class MainForm
 		   		 dblesen.PerformClick()
 		   		 statusBarPanel1.Text = "Fertig"
 	
-	 Catch dbadd As Exception
+	 Catch ex As Exception
 	  thedbcon.Close()
 	  statusBarPanel1.Text = "Fehler!"
 			' A duplicate Kanal_ID is recognised by the German Jet error text for a key violation.
-			If InStr(dbadd.Message,"Primärschlüssel oder die Beziehung mehrfach vorkommende Werte") <>0 Then
+			If InStr(ex.Message,"Primärschlüssel oder die Beziehung mehrfach vorkommende Werte") <>0 Then
 	   			Msgbox("Die Kanal-ID '" & dbkanalid.Text & "' existiert schon in der Datenbank!")	   
 	  		Else
-	 	   	Statusakt("Fehler beim zufügen zu 'Pids': " & dbadd.Message )
+	 	   	Statusakt("Fehler beim zufügen zu 'Pids': " & ex.Message )
 	  		End If
 	 End Try
 	End Sub
@@ -424,10 +418,10 @@ Partial Public Class MainForm
 				 statusBarPanel1.Text =  "Löschen abgebrochen!"
 				 End Select
 
-	 Catch dbd As Exception
+	 Catch ex As Exception
 	  thedbcon.Close()
 	  statusBarPanel1.Text = "Fehler!"
-	  				 Statusakt("Fehler beim löschen aus 'Pids': " & dbd.Message )
+	  				 Statusakt("Fehler beim löschen aus 'Pids': " & ex.Message )
 	 End Try
 	
 	 	
@@ -444,7 +438,7 @@ Partial Public Class MainForm
 	   		datagrid1.CurrentRowIndex = htsi.Row
 	   		DataGrid1Click(sender,e)
 	 	End Select
-	 Catch dgt1 As Exception
+	 Catch ex As Exception
 	 End Try
 	End Sub
 	 
@@ -465,7 +459,7 @@ Partial Public Class MainForm
 	 Dim thedbcon As OleDb.OleDbConnection = Nothing
 	 If System.IO.File.Exists(openFileDialog1.FileName) Then
 	  Dim dateiname As String = openFileDialog1.FileName
-	  Dim strim As New StreamReader(dateiname)
+	  Dim csvleser As New StreamReader(dateiname)
 	 
 	 
 	 
@@ -476,19 +470,19 @@ Partial Public Class MainForm
        Dim thedbcmdi As New OleDb.OleDbCommand(" ", thedbcon)
     
 	  Dim z As Integer = 0
-	  Dim kanald() As String
+	  Dim felder() As String
 	  Dim transaktion As OleDb.OleDbTransaction = Nothing
-	  While strim.Peek <> -1
+	  While csvleser.Peek <> -1
 		   		   If z >= kanalids.Length - 1 Then ReDim Preserve kanalids(z + 1), kanalnames(z + 1), vpids(z + 1), apids1(z + 1), apids2(z + 1), apids3(z + 1)
-		   		   kanald = getcsv(strim.ReadLine)
+		   		   felder = getcsv(csvleser.ReadLine)
 		   		   ' Quotes are stripped. A line with fewer than six fields raises an index error,
 		   		   ' which is reported further down as missing fields.
-		   		   kanalids(z) = kanald(0).Replace("""","")
-					kanalnames(z) = kanald(1).Replace("""","")
-					vpids(z) = kanald(2).Replace("""","")
-		   		   apids1(z) = kanald(3).Replace("""","")
-		   			apids2(z) = kanald(4).Replace("""","")
-		   			apids3(z) = kanald(5).Replace("""","")
+		   		   kanalids(z) = felder(0).Replace("""","")
+					kanalnames(z) = felder(1).Replace("""","")
+					vpids(z) = felder(2).Replace("""","")
+		   		   apids1(z) = felder(3).Replace("""","")
+		   			apids2(z) = felder(4).Replace("""","")
+		   			apids3(z) = felder(5).Replace("""","")
 		   			z += 1
 		  End While
 		  ' Yes appends to the existing rows, No empties the table first, and Cancel stops without
@@ -504,11 +498,11 @@ Partial Public Class MainForm
 				thedbcmdi.Transaction = transaktion
 		 		thedbcmdd.ExecuteNonQuery()
 				Case Windows.Forms.DialogResult.Cancel
-				 strim.Close()
+				 csvleser.Close()
 				 statusBarPanel1.Text =  "Abgebrochen"
 				 Exit Sub
 				Case Windows.Forms.DialogResult.Ignore
-				 strim.Close()
+				 csvleser.Close()
 				 statusBarPanel1.Text =  "Abgebrochen"
 				 Exit Sub
 				End Select
@@ -526,19 +520,19 @@ Partial Public Class MainForm
                  End While
                  If transaktion IsNot Nothing Then transaktion.Commit()
                  thedbcon.Close() 'verbindung schliessen
-                 strim.Close()
+                 csvleser.Close()
 			   	 dblesen.PerformClick()
-    Catch dbdat As exception
+    Catch ex As exception
     thedbcon.Close()
-     strim.Close()
+     csvleser.Close()
      ' Both errors are recognised by German message text.
-     If InStr(dbdat.Message,"Der Index war") <> 0  Then
+     If InStr(ex.Message,"Der Index war") <> 0  Then
       MsgBox("Die Datei " & vbCrLf & dateiname & vbcrlf & " enthält nicht die benötigten Felder")
-      ElseIf InStr(dbdat.Message,"Primärschlüssel oder die Beziehung mehrfach vorkommende Werte") <> 0 Then
+      ElseIf InStr(ex.Message,"Primärschlüssel oder die Beziehung mehrfach vorkommende Werte") <> 0 Then
        Msgbox("Die Werte sind nicht eindeutig! Import abgebrochen!")
      Else
      statusBarPanel1.Text = "Fehler!"
-     Statusakt("Fehler beim Import: " & dbdat.Message)
+     Statusakt("Fehler beim Import: " & ex.Message)
      End If
     
     End Try
