@@ -368,9 +368,9 @@ Partial Public Class MainForm
                     Statusakt(datensatz & " Datensatzvariablen erstellt!")
                     progressBar1.Value = 0
                     progressBar1.Update()
-                Catch f As Exception
+                Catch ex As Exception
                     sr.Close()
-                    Statusakt("Fehler bei Variablenerstellung: " & Chr(13) & Chr(10) & f.Message)
+                    Statusakt("Fehler bei Variablenerstellung: " & Chr(13) & Chr(10) & ex.Message)
                     Me.Refresh()
                     enableall()
                     Exit Sub
@@ -482,8 +482,8 @@ Partial Public Class MainForm
                     Next
 
                     '****************************************************************************************************************
-                Catch f As Exception
-                    Statusakt("Fehler beim splitten: " & Chr(13) & Chr(10) & f.Message)
+                Catch ex As Exception
+                    Statusakt("Fehler beim splitten: " & Chr(13) & Chr(10) & ex.Message)
                     enableall()
                     Exit Sub
                 End Try
@@ -557,9 +557,9 @@ Partial Public Class MainForm
                     progressBar1.Value = 0
                     progressBar1.Update()
                     Statusakt((sachanzneu - uebertragungszaehler) & " Datensätze wurden in die Datenbank:" & vbCrLf & internmdbpfad & vbCrLf & "geschrieben!")
-                Catch f As Exception
+                Catch ex As Exception
                     intmdbcon.Close()
-                    Statusakt("Fehler bei schreiben in Tabelle: " & Chr(13) & Chr(10) & f.Message)
+                    Statusakt("Fehler bei schreiben in Tabelle: " & Chr(13) & Chr(10) & ex.Message)
                     enableall()
                     Exit Sub
                 End Try
@@ -570,7 +570,7 @@ Partial Public Class MainForm
                     ' Errors from compacting are ignored, because the data is already written
                     ' at this point.
                     InternmdbkomprimierenClick(sender, e)
-                Catch f As Exception
+                Catch ex As Exception
 
                 End Try
 
@@ -617,11 +617,11 @@ Partial Public Class MainForm
                     End If
 
                 End If
-            Catch x As Exception
-                If InStr(x.Message, "already exists") Then 'Destination Datei existiert schon
+            Catch ex As Exception
+                If InStr(ex.Message, "already exists") Then 'Destination Datei existiert schon
                     Statusakt("Archivdatei existiert schon! Kopieren abgebrochen!")
                 Else
-                    Statusakt("kopieren fehlgeschlagen: " & x.Message)
+                    Statusakt("kopieren fehlgeschlagen: " & ex.Message)
                 End If
             End Try
 
