@@ -370,7 +370,7 @@ Partial Public Class MainForm
                     progressBar1.Update()
                 Catch ex As Exception
                     sr.Close()
-                    Statusakt("Fehler bei Variablenerstellung: " & Chr(13) & Chr(10) & ex.Message)
+                    Statusakt("Fehler bei Variablenerstellung: " & vbCrLf & ex.Message)
                     Me.Refresh()
                     enableall()
                     Exit Sub
@@ -427,7 +427,7 @@ Partial Public Class MainForm
                                 datefile.WriteLine("")
                             Next
                             datefile.Close()
-                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
+                            Statusakt("Datei im Fragment-Ordner erstellt: " & vbCrLf & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
                             Me.Refresh()
                         End If
                         If letztsuchpunkt(datensatz) > 0 And datensatz = 1 Then
@@ -445,7 +445,7 @@ Partial Public Class MainForm
                                 datefile.WriteLine("")
                             Next
                             datefile.Close()
-                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
+                            Statusakt("Datei im Fragment-Ordner erstellt: " & vbCrLf & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
                         End If
                         If letztsuchpunkt(datensatz) > 0 And datensatz = 2 Then
                             Dim datefile As New StreamWriter(splitpfad & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt", False, Encoding.Default)
@@ -460,7 +460,7 @@ Partial Public Class MainForm
                                 datefile.WriteLine("")
                             Next
                             datefile.Close()
-                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
+                            Statusakt("Datei im Fragment-Ordner erstellt: " & vbCrLf & "mguide_split_" & Format(Now, "yyyy-MM-dd") & "_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
                         End If
 
                         If letztsuchpunkt(datensatz) > 0 And datensatz = 3 Then
@@ -476,14 +476,14 @@ Partial Public Class MainForm
                                 datefile.WriteLine("")
                             Next
                             datefile.Close()
-                            Statusakt("Datei im Fragment-Ordner erstellt: " & Chr(13) & Chr(10) & "mguide_split_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
+                            Statusakt("Datei im Fragment-Ordner erstellt: " & vbCrLf & "mguide_split_" & datensatz & "_(vom " & Format(zeitgrenzen(datensatz), "dd-MM-yyyy") & " bis " & Format(sendunganfang(letztsuchpunkt(datensatz)), "dd-MM-yyyy#hh-mm") & ").txt")
                         End If
 
                     Next
 
                     '****************************************************************************************************************
                 Catch ex As Exception
-                    Statusakt("Fehler beim splitten: " & Chr(13) & Chr(10) & ex.Message)
+                    Statusakt("Fehler beim splitten: " & vbCrLf & ex.Message)
                     enableall()
                     Exit Sub
                 End Try
@@ -559,7 +559,7 @@ Partial Public Class MainForm
                     Statusakt((sachanzneu - uebertragungszaehler) & " Datensätze wurden in die Datenbank:" & vbCrLf & internmdbpfad & vbCrLf & "geschrieben!")
                 Catch ex As Exception
                     intmdbcon.Close()
-                    Statusakt("Fehler bei schreiben in Tabelle: " & Chr(13) & Chr(10) & ex.Message)
+                    Statusakt("Fehler bei schreiben in Tabelle: " & vbCrLf & ex.Message)
                     enableall()
                     Exit Sub
                 End Try
@@ -627,7 +627,7 @@ Partial Public Class MainForm
 
         Else
             'If no file is specified! Nothing will be read!------------------------
-            MessageBox.Show("Fehler: " & Chr(13) & Chr(10) & "Datei nicht vorhanden!", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            MessageBox.Show("Fehler: " & vbCrLf & "Datei nicht vorhanden!", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End If
 
         If tempdel.Checked = True Then

@@ -210,7 +210,7 @@ Partial Public Class MainForm
                 Dim tempreader As New StreamReader(dateiname & ".temp")
                 Dim sw As StreamWriter
                 sw = New StreamWriter(dateiname)
-                sw.NewLine = Chr(10)
+                sw.NewLine = vbLf
                 b = 0
                 Do While tempreader.Peek() <> -1
                     b = b + 1
@@ -433,9 +433,9 @@ Partial Public Class MainForm
             If dboxloop = True Then Exit Sub
             boxzeit.Text = inetReadFile("http://" & BoxIP.Text & "/control/gettime", 1000)
             ' The box replies end with a line feed, which would otherwise appear in the text box.
-            boxzeit.Text = boxzeit.Text.Replace(Chr(10), "")
+            boxzeit.Text = boxzeit.Text.Replace(vbLf, "")
             boxdatum.Text = inetReadFile("http://" & BoxIP.Text & "/control/getdate", 1000)
-            boxdatum.Text = boxdatum.Text.Replace(Chr(10), "")
+            boxdatum.Text = boxdatum.Text.Replace(vbLf, "")
             pczeit.Text = TimeString
             pcdatum.Text = Today
         Catch ex As Exception

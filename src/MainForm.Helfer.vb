@@ -163,7 +163,7 @@ Partial Public Class MainForm
     ''' The box's reply split at line feeds; the last element is kept, the callers skip it.
     ''' </summary>
     Private Function GetChannels(ByVal text As String) As String()
-        Return text.Split(Chr(10))
+        Return text.Split(vbLf)
     End Function
 
     Public Shared Shadows Function Left(ByVal text As String, ByVal anzahl As Integer) As String
@@ -212,7 +212,7 @@ Partial Public Class MainForm
         Statusakt("intern.mdb " & If(File.Exists(internmdbpfad), "vorhanden", "nicht gefunden!"))
         Statusakt("udrec.exe " & If(File.Exists(udrecpfad), "vorhanden", "nicht gefunden!"))
         Try
-            Statusakt("Box " & BoxIP.Text & " antwortet: " & inetReadFile("http://" & BoxIP.Text & "/control/gettime", 2000).Replace(Chr(10), ""))
+            Statusakt("Box " & BoxIP.Text & " antwortet: " & inetReadFile("http://" & BoxIP.Text & "/control/gettime", 2000).Replace(vbLf, ""))
         Catch ex As Exception
             Statusakt("Box " & BoxIP.Text & " antwortet nicht: " & ex.Message)
         End Try
