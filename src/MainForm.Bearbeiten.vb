@@ -42,9 +42,9 @@ Partial Public Class MainForm
         'Finden der Zeilen zu jeder Sendung ---------------------------------
         If File.Exists(eingabedatei.Text) = True Then
             Dim sr As New StreamReader(eingabedatei.Text) 'Streamreader erzeugen und zeiger setzen
-            Dim ltext As Integer = 0
+            Dim zeilenanzahl As Integer = 0
             Dim sachanz As Integer = 0
-            Dim gedreht As Integer = 0
+            Dim fortschritt As Integer = 0
             Dim temparr(10) As String
             Dim az As Integer = 0
             Dim zaehler As Integer = 0
@@ -66,14 +66,14 @@ Partial Public Class MainForm
                 If strline + "----" = "----" Then
                     zaehler += 1
                 End If
-                ltext += 1
+                zeilenanzahl += 1
                 If strline.StartsWith("Titel:") Then
                     sachanz += 1
                 End If
             Loop Until sr.Peek = -1
             sr.Close()
 
-            progressBar1.Maximum = ltext
+            progressBar1.Maximum = zeilenanzahl
 
             sr = New StreamReader(eingabedatei.Text) 'file anlegen
             az = 0
@@ -229,8 +229,8 @@ Partial Public Class MainForm
                 Do
                     Line = sr.ReadLine 'from der orginal datei lesen
                     doppelte += 1
-                    gedreht += 1
-                    progressBar1.Value = gedreht
+                    fortschritt += 1
+                    progressBar1.Value = fortschritt
                     progressBar1.Update()
                     If doppelte > 0 And letzteline + "----" = "----" Then sachanzneu = sachanzneu - 1
                 Loop Until letzteline <> Line Or sr.Peek = -1

@@ -16,7 +16,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub updatemovieguide(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim udrecprozess As New Process
-        Dim temp As Integer = 0
+        Dim zeile As Integer = 0
 
         If mgstandardradio.Checked = True Then
             movieguide.Text = mgstandard.Text
@@ -89,7 +89,7 @@ Partial Public Class MainForm
                     If udrecprozess.WaitForExit(1000) = True Then
                         ' Reads two lines and keeps only the second, so the version must be on the
                         ' second line of the "-help" output.
-                        For temp = 0 To 1
+                        For zeile = 0 To 1
                             udrecaktver.Text = Ausgabe.ReadLine
                         Next
                         ' Cuts the line just before the space that precedes "by", so "udrec 1.2 by
@@ -271,32 +271,32 @@ Partial Public Class MainForm
     ''' eingabedatei at that file.
     ''' </summary>
     Private Sub entpacken()
-        Dim s As New ZipInputStream(File.OpenRead(config))
+        Dim zipstream As New ZipInputStream(File.OpenRead(config))
         Dim endung As String = ".unzipped"
         Dim dateiname As String
         ' The downloaded file is used only if it exists and both the online and download options
         ' are set. Otherwise the configured input file is used.
         ' The stream on the ini is only a placeholder; closed, it no longer locks the ini.
-        s.Close()
+        zipstream.Close()
         If File.Exists(lokalpfad.Text) And onlinecheck.Checked = True And downloadausgabecheck.Checked = True Then
-            s = New ZipInputStream(File.OpenRead(lokalpfad.Text))
+            zipstream = New ZipInputStream(File.OpenRead(lokalpfad.Text))
         ElseIf File.Exists(eingabedatei.Text) Then
-            s = New ZipInputStream(File.OpenRead(eingabedatei.Text))
+            zipstream = New ZipInputStream(File.OpenRead(eingabedatei.Text))
         Else
-            s.Close()
+            zipstream.Close()
             Statusakt("Fehler in Profil: " & comboBox1.SelectedItem)
             Statusakt("Datei nicht vorhanden:")
             Statusakt(eingabedatei.Text)
             erfolg = False
             Exit Sub
         End If
-        Dim streamWriter As FileStream = Nothing
+        Dim entpacktedatei As FileStream = Nothing
         Try
 
 
             ' An archive with no entries makes theEntry Nothing. Reading .Name then throws, and
             ' the Catch reports it.
-            Dim theEntry As ZipEntry = s.GetNextEntry()
+            Dim theEntry As ZipEntry = zipstream.GetNextEntry()
             dateiname = Path.GetFileName(theEntry.Name)
             ' A directory entry has an empty file name, so nothing is written, but the success
             ' message still follows.
@@ -306,30 +306,30 @@ Partial Public Class MainForm
                 Dim data(2048) As Byte
                 ' The same choice as for eingabedatei after the Try, so the unpacked file is read.
                 If downloadausgabecheck.Checked = True Then
-                    streamWriter = File.Create(lokalpfad.Text & ".unzipped")
+                    entpacktedatei = File.Create(lokalpfad.Text & ".unzipped")
                 Else
-                    streamWriter = File.Create(eingabedatei.Text & ".unzipped")
+                    entpacktedatei = File.Create(eingabedatei.Text & ".unzipped")
                 End If
                 Do
-                    size = s.Read(data, 0, data.Length)
+                    size = zipstream.Read(data, 0, data.Length)
                     If size > 0 Then
-                        streamWriter.Write(data, 0, size)
+                        entpacktedatei.Write(data, 0, size)
                     Else
                         Exit Do
                     End If
                 Loop
-                streamWriter.Close()
+                entpacktedatei.Close()
             End If
-            theEntry = s.GetNextEntry
+            theEntry = zipstream.GetNextEntry
             If Not theEntry Is Nothing Then
                 Statusakt("ACHTUNG: Das Archiv enthält mehrere Dateien." & vbCrLf & "Es wird nur die erste verarbeitet!")
             End If
             Statusakt("Datei " & dateiname & " entpackt")
-            s.Close()
+            zipstream.Close()
             erfolg = True
         Catch ex As Exception
-            s.Close()
-            If streamWriter IsNot Nothing Then streamWriter.Close()
+            zipstream.Close()
+            If entpacktedatei IsNot Nothing Then entpacktedatei.Close()
             ' A file that is not a zip is taken as already unpacked. The suffix is cleared so the
             ' raw file is used, and the run still counts as a success.
             If InStr(1, ex.Message, "Wrong Local header") > 0 Then

@@ -137,16 +137,16 @@ Partial Public Class MainForm
 					' The channel name is appended after ";". This is what the ";" split recovers
 					' as the name part when the file is built.
 					senderliste(i) = senderliste(i) & ";" & dboxsender.SelectedItem
-					Dim hit as Boolean = true
+					Dim neu as Boolean = true
 					For Each o As Object In Me.myservicescheck.Items
 						' Duplicate check compares the whole entry including the appended name.
 						' The same sub-channel under another name is added again.
 						If senderliste(i) = o Then
-							hit = False
+							neu = False
 							Exit For
 						End If
 					Next
-					If hit = True Then
+					If neu = True Then
 						Me.myservicescheck.Items.Add(senderliste(i))
 					End If
 				Next

@@ -132,9 +132,9 @@ Partial Public Class MainForm
 		inistart()
 	End Sub
 	Private Sub profilwegclick(ByVal sender As Object, ByVal e As System.EventArgs)
-		Dim a As Windows.Forms.DialogResult
-		a = MessageBox.Show("Wollen Sie das ausgewählte Profil wirklich löschen?", "Bestätigung", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-		If a = Windows.Forms.DialogResult.Yes Then
+		Dim antwort As Windows.Forms.DialogResult
+		antwort = MessageBox.Show("Wollen Sie das ausgewählte Profil wirklich löschen?", "Bestätigung", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+		If antwort = Windows.Forms.DialogResult.Yes Then
 			ini.DeleteSection(comboBox1.Text)
 			comboBox1.Items.Clear()
 			' "Profil" holds a list index (see beenden). After a deletion the old index can point
