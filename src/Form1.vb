@@ -17,7 +17,7 @@ Public Class Form1
 		' them.
 		Me.listBox2.SelectedIndex = Me.listBox1.SelectedIndex
 		' For "1234 Sport" IndexOf returns 4, the count passed.
-		Form1.kanalid = MainForm.Left(CStr(Me.listBox2.SelectedItem), Me.listBox2.SelectedItem.ToString().IndexOf(" "))
+		Form1.kanalid = Strings.Left(CStr(Me.listBox2.SelectedItem), Me.listBox2.SelectedItem.ToString().IndexOf(" "))
 		Me.Close()
 	End Sub
 	

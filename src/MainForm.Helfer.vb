@@ -166,10 +166,6 @@ Partial Public Class MainForm
         Return text.Split(vbLf)
     End Function
 
-    Public Shared Shadows Function Left(ByVal text As String, ByVal anzahl As Integer) As String
-        Return Strings.Left(text, anzahl)
-    End Function
-
     ''' <summary>
     ''' Leads through the steps of the tab, asking before each and stopping at No. The channel for
     ''' the sub-channels is chosen in the channel list (Form1).
