@@ -43,7 +43,6 @@ Partial Public Class MainForm
         If File.Exists(eingabedatei.Text) = True Then
             Dim sr As New StreamReader(eingabedatei.Text) 'Streamreader erzeugen und zeiger setzen
             Dim zeilenanzahl As Integer = 0
-            Dim sachanz As Integer = 0
             Dim fortschritt As Integer = 0
             Dim temparr(10) As String
             Dim az As Integer = 0
@@ -67,9 +66,6 @@ Partial Public Class MainForm
                     zaehler += 1
                 End If
                 zeilenanzahl += 1
-                If strline.StartsWith("Titel:") Then
-                    sachanz += 1
-                End If
             Loop Until sr.Peek = -1
             sr.Close()
 
@@ -493,7 +489,6 @@ Partial Public Class MainForm
                 Dim uebertragungszaehler, suchindex As Integer
                 uebertragungszaehler = 0
                 Dim uebernehmen As Boolean = True
-                Dim zeilenzahlwrite As Integer = 10000
                 Dim intmdbcon As New OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0; data source=" & internmdbpfad & ";")
                 Try
                     statusBarPanel1.Text = "Schreibe Daten in die Datenbank..."
@@ -523,7 +518,6 @@ Partial Public Class MainForm
                         Application.DoEvents()
                         'writing
                         If uebernehmen = True Then
-                            zeilenzahlwrite += 1
                             ' OLE DB parameters are positional with "?" placeholders. Their
                             ' order must match the column list, and their names, such as
                             ' "Laenge" for Länge, do not matter.
