@@ -110,8 +110,8 @@ Partial Public Class MainForm
             Dim sendungenarr(,) As String = New String(sachanzneu, 7) {}
             Dim sendernamenarr(sachanzneu) As String
             Dim sendunganfang(sachanzneu) As DateTime
-            Dim sendungendeV(sachanzneu) As DateTime
-            Dim episodengenrearrneu(sachanzneu) As String
+            Dim sendungende(sachanzneu) As DateTime
+            Dim episodenarr(sachanzneu) As String
             Dim titelarr(sachanzneu) As String
             Dim tonoptionenarr(sachanzneu) As String
             Dim beschreiben1arr(sachanzneu) As String
@@ -121,7 +121,7 @@ Partial Public Class MainForm
             Dim darstellerarr(sachanzneu) As String
             Dim genrearr(sachanzneu) As String
             Dim produktionarr(sachanzneu) As String
-            Dim laengearr2(sachanzneu) As String
+            Dim laengearr(sachanzneu) As String
             Dim Gesamtlaenge(sachanzneu) As Integer
             Dim sparr() As String = suchenach.Text.Split(";"c)
             ' The current system year is used both for the leap-year test and as the year of
@@ -287,17 +287,17 @@ Partial Public Class MainForm
 
 
                                 Case 2
-                                    episodengenrearrneu(datensatz) = Replace(Microsoft.VisualBasic.Left(sendungenarr(datensatz, az), InStr(sendungenarr(datensatz, az), "- Genre:")), "Episode: ", "")
+                                    episodenarr(datensatz) = Replace(Microsoft.VisualBasic.Left(sendungenarr(datensatz, az), InStr(sendungenarr(datensatz, az), "- Genre:")), "Episode: ", "")
                                     genrearr(datensatz) = Microsoft.VisualBasic.Right(sendungenarr(datensatz, az), Len(sendungenarr(datensatz, az)) - InStr(sendungenarr(datensatz, az), "- Genre:") - 1)
                                     genrearr(datensatz) = Replace(Microsoft.VisualBasic.Left(genrearr(datensatz), InStr(genrearr(datensatz), "- Länge:") - 1), "Genre: ", "")
-                                    laengearr2(datensatz) = Replace(Microsoft.VisualBasic.Right(sendungenarr(datensatz, az), Len(sendungenarr(datensatz, az)) - InStr(sendungenarr(datensatz, az), "Länge:") + 1), "Länge: ", "")
-                                    laengearr2(datensatz) = Replace(laengearr2(datensatz), " Stunden", "")
+                                    laengearr(datensatz) = Replace(Microsoft.VisualBasic.Right(sendungenarr(datensatz, az), Len(sendungenarr(datensatz, az)) - InStr(sendungenarr(datensatz, az), "Länge:") + 1), "Länge: ", "")
+                                    laengearr(datensatz) = Replace(laengearr(datensatz), " Stunden", "")
                                     ' "01:35" gives 1 * 60 + 35 = 95 minutes. This only holds
                                     ' for the fixed two-digit hh:mm written during cleanup.
-                                    Gesamtlaenge(datensatz) = (Val(Microsoft.VisualBasic.Left(laengearr2(datensatz), 2)) * 60) + Val(Microsoft.VisualBasic.Right(laengearr2(datensatz), 2))
+                                    Gesamtlaenge(datensatz) = (Val(Microsoft.VisualBasic.Left(laengearr(datensatz), 2)) * 60) + Val(Microsoft.VisualBasic.Right(laengearr(datensatz), 2))
                                     ' The end is the start plus the length. For example 20:15
                                     ' plus 95 minutes gives 21:50.
-                                    sendungendeV(datensatz) = DateAdd(DateInterval.Minute, Gesamtlaenge(datensatz), sendunganfang(datensatz))
+                                    sendungende(datensatz) = DateAdd(DateInterval.Minute, Gesamtlaenge(datensatz), sendunganfang(datensatz))
                                 Case 3
                                     produktionarr(datensatz) = sendungenarr(datensatz, az)
                                 Case 4
@@ -415,7 +415,7 @@ Partial Public Class MainForm
                                 ' the cleaned file.
                                 datefile.WriteLine(sendernamenarr(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
                                 datefile.WriteLine("Titel: " & titelarr(Sendungarraypunkt))
-                                datefile.WriteLine("Episode: " & episodengenrearrneu(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr2(Sendungarraypunkt) & " Stunden")
+                                datefile.WriteLine("Episode: " & episodenarr(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr(Sendungarraypunkt) & " Stunden")
                                 datefile.WriteLine(produktionarr(Sendungarraypunkt))
                                 datefile.WriteLine("Bild- und Tonformate: " & tonoptionenarr(Sendungarraypunkt))
                                 datefile.WriteLine("Darsteller: " & darstellerarr(Sendungarraypunkt))
@@ -433,7 +433,7 @@ Partial Public Class MainForm
                             For Sendungarraypunkt = letztsuchpunkt(datensatz - 1) + 1 To letztsuchpunkt(datensatz)
                                 datefile.WriteLine(sendernamenarr(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
                                 datefile.WriteLine("Titel: " & titelarr(Sendungarraypunkt))
-                                datefile.WriteLine("Episode: " & episodengenrearrneu(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr2(Sendungarraypunkt) & " Stunden")
+                                datefile.WriteLine("Episode: " & episodenarr(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr(Sendungarraypunkt) & " Stunden")
                                 datefile.WriteLine(produktionarr(Sendungarraypunkt))
                                 datefile.WriteLine("Bild- und Tonformate: " & tonoptionenarr(Sendungarraypunkt))
                                 datefile.WriteLine("Darsteller: " & darstellerarr(Sendungarraypunkt))
@@ -448,7 +448,7 @@ Partial Public Class MainForm
                             For Sendungarraypunkt = letztsuchpunkt(datensatz - 1) + 1 To letztsuchpunkt(datensatz)
                                 datefile.WriteLine(sendernamenarr(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
                                 datefile.WriteLine("Titel: " & titelarr(Sendungarraypunkt))
-                                datefile.WriteLine("Episode: " & episodengenrearrneu(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr2(Sendungarraypunkt) & " Stunden")
+                                datefile.WriteLine("Episode: " & episodenarr(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr(Sendungarraypunkt) & " Stunden")
                                 datefile.WriteLine(produktionarr(Sendungarraypunkt))
                                 datefile.WriteLine("Bild- und Tonformate: " & tonoptionenarr(Sendungarraypunkt))
                                 datefile.WriteLine("Darsteller: " & darstellerarr(Sendungarraypunkt))
@@ -464,7 +464,7 @@ Partial Public Class MainForm
                             For Sendungarraypunkt = letztsuchpunkt(datensatz - 1) + 1 To letztsuchpunkt(datensatz)
                                 datefile.WriteLine(sendernamenarr(Sendungarraypunkt) & ": " & Format(sendunganfang(Sendungarraypunkt), "dd.MM.") & "/" & Format(sendunganfang(Sendungarraypunkt), "HH:mm"))
                                 datefile.WriteLine("Titel: " & titelarr(Sendungarraypunkt))
-                                datefile.WriteLine("Episode: " & episodengenrearrneu(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr2(Sendungarraypunkt) & " Stunden")
+                                datefile.WriteLine("Episode: " & episodenarr(Sendungarraypunkt) & " Genre: " & genrearr(Sendungarraypunkt) & "- Länge: " & laengearr(Sendungarraypunkt) & " Stunden")
                                 datefile.WriteLine(produktionarr(Sendungarraypunkt))
                                 datefile.WriteLine("Bild- und Tonformate: " & tonoptionenarr(Sendungarraypunkt))
                                 datefile.WriteLine("Darsteller: " & darstellerarr(Sendungarraypunkt))
@@ -527,17 +527,17 @@ Partial Public Class MainForm
                             intoutDBcmd.Parameters.Add(New OleDbParameter("Sender", sendernamenarr(sendung).Replace("'", "")))
                             ' Start and end are stored as culture-formatted text.
                             intoutDBcmd.Parameters.Add(New OleDbParameter("Start", sendunganfang(sendung).ToString))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Ende", sendungendeV(sendung).ToString))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Ende", sendungende(sendung).ToString))
                             intoutDBcmd.Parameters.Add(New OleDbParameter("Tonoptionen", tonoptionenarr(sendung).Replace("'", "")))
                             intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung1", beschreiben1arr(sendung).Replace("'", "")))
                             intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung2", beschreiben2arr(sendung).Replace("'", "")))
                             intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung3", beschreiben3arr(sendung).Replace("'", "")))
                             intoutDBcmd.Parameters.Add(New OleDbParameter("Beschreibung4", beschreiben4arr(sendung).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Episode", episodengenrearrneu(sendung).Replace("'", "")))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Episode", episodenarr(sendung).Replace("'", "")))
                             intoutDBcmd.Parameters.Add(New OleDbParameter("Genre", genrearr(sendung).Replace("'", "")))
                             intoutDBcmd.Parameters.Add(New OleDbParameter("Darsteller", darstellerarr(sendung).Replace("'", "")))
                             intoutDBcmd.Parameters.Add(New OleDbParameter("Produktion", produktionarr(sendung).Replace("'", "")))
-                            intoutDBcmd.Parameters.Add(New OleDbParameter("Laenge", laengearr2(sendung) & ""))
+                            intoutDBcmd.Parameters.Add(New OleDbParameter("Laenge", laengearr(sendung) & ""))
                             intoutDBcmd.ExecuteNonQuery()
                         End If
                         ' Reset for every record, so one skipped broadcast does not block the
