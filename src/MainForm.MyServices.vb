@@ -56,7 +56,7 @@ Partial Public Class MainForm
 	End Sub
 	
 	Private Sub DboxsenderholenClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-		Dim i As Object = 0
+		Dim i As Int32 = 0
 		Dim timeout As Int32
 		Dim senderliste() As String
 		Dim result As String
@@ -189,7 +189,7 @@ Partial Public Class MainForm
 		' was. The Catch closes the writer if it was opened.
 		Dim objStreamWriter As StreamWriter = Nothing
 		Dim flagout As Boolean = false
-		Dim i As Object = 0
+		Dim i As Int32 = 0
 		Dim senderform3 As Form3 = new Form3
 		Dim timeout As Int32
 		Dim str As String

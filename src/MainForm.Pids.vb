@@ -75,7 +75,7 @@ Partial Public Class MainForm
 	 
 	Private Sub DbdboxtestClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 	 Dim lpids As String
-	 Dim ls As Object
+	 Dim ls As Integer
 	 
 	 	' The placeholder text "KanalId" also counts as no channel chosen.
 	 	If dbkanalid.Text = "" Or dbkanalid.Text = "KanalId" Then
@@ -161,7 +161,7 @@ Partial Public Class MainForm
 	   
 	   lpids = inetReadFile("http://" & BoxIP.Text & "/control/channellist", sverbzeit)
 	   lpidswerte = GetChannels(lpids)
-	   Dim idn As Object
+	   Dim idn As Integer
 	   For idn = 0 To lpidswerte.Length-1
 	    ' The first channel line that starts with the id text and a space wins, and "id " is
 	    ' removed from it to leave the name.
